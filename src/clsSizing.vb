@@ -160,7 +160,7 @@ Public Class clsSizing
     ''' converted.
     ''' </summary>
     Public Sub ModifyUnits()
-        If (m_Units = enumUnits.SI) Then Exit Sub
+        If (m_Units = UnitsEnum.SI) Then Exit Sub
 
         m_FlowRate /= UnitsConversionTable(VariableUnitsTable(FlaresVariables.MassFlowRate.ToString))
         m_PressureTip /= UnitsConversionTable(VariableUnitsTable(FlaresVariables.Pressure.ToString))
@@ -172,7 +172,7 @@ Public Class clsSizing
 
         ' Sizing reads air temperature only outside the PEMEX branch, so it is converted only
         ' there.
-        If (m_CalculationMethod <> enumCalculationMethod.PEMEX) Then
+        If (m_CalculationMethod <> MethodEnum.Simple) Then
             m_AirTemperature /= UnitsConversionTable(VariableUnitsTable(FlaresVariables.Temperature.ToString))
         End If
     End Sub
@@ -210,7 +210,7 @@ Public Class clsSizing
         ' steps take its square root.
         FlameLength = CSng(m_Transmissivity * m_FractionRadiated * m_HeatReleased / (4.0F * System.Math.PI * m_AllowableMaximumRadiation))
 
-        If (m_CalculationMethod = enumCalculationMethod.PEMEX) Then
+        If (m_CalculationMethod = MethodEnum.Simple) Then
             ' PEMEX uses wind over exit speed, while the other method uses exit over wind speed.
             ' Do not swap them.
             WindSpeed = m_DesignWindSpeed / m_ExitSpeed
@@ -267,7 +267,7 @@ Public Class clsSizing
     ''' </summary>
     ReadOnly Property StackHeight() As Single
         Get
-            If (m_Units = enumUnits.SI) Then
+            If (m_Units = UnitsEnum.SI) Then
                 StackHeight = m_StackHeight
             Else
                 StackHeight = m_StackHeight * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString))
@@ -277,7 +277,7 @@ Public Class clsSizing
 
     ReadOnly Property StackDiameter() As Single
         Get
-            If (m_Units = enumUnits.SI) Then
+            If (m_Units = UnitsEnum.SI) Then
                 StackDiameter = m_StackDiameter
             Else
                 StackDiameter = m_StackDiameter * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Diameter.ToString))
@@ -287,7 +287,7 @@ Public Class clsSizing
 
     ReadOnly Property HeatReleased() As Single
         Get
-            If (m_Units = enumUnits.SI) Then
+            If (m_Units = UnitsEnum.SI) Then
                 HeatReleased = m_HeatReleased
             Else
                 HeatReleased = m_HeatReleased * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Power.ToString))
@@ -297,7 +297,7 @@ Public Class clsSizing
 
     ReadOnly Property FlameLength() As Single
         Get
-            If (m_Units = enumUnits.SI) Then
+            If (m_Units = UnitsEnum.SI) Then
                 FlameLength = m_FlameLength
             Else
                 FlameLength = m_FlameLength * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Length.ToString))
@@ -307,7 +307,7 @@ Public Class clsSizing
 
     ReadOnly Property ExitSpeed() As Single
         Get
-            If (m_Units = enumUnits.SI) Then
+            If (m_Units = UnitsEnum.SI) Then
                 ExitSpeed = m_ExitSpeed
             Else
                 ExitSpeed = m_ExitSpeed * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString))
@@ -317,7 +317,7 @@ Public Class clsSizing
 
     ReadOnly Property HorizontalDistanceToFlameCentre() As Single
         Get
-            If (m_Units = enumUnits.SI) Then
+            If (m_Units = UnitsEnum.SI) Then
                 HorizontalDistanceToFlameCentre = m_HorizontalDistanceToFlameCentre
             Else
                 HorizontalDistanceToFlameCentre = m_HorizontalDistanceToFlameCentre * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString))
@@ -327,7 +327,7 @@ Public Class clsSizing
 
     ReadOnly Property VerticalDistanceToFlameCentre() As Single
         Get
-            If (m_Units = enumUnits.SI) Then
+            If (m_Units = UnitsEnum.SI) Then
                 VerticalDistanceToFlameCentre = m_VerticalDistanceToFlameCentre
             Else
                 VerticalDistanceToFlameCentre = m_VerticalDistanceToFlameCentre * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString))

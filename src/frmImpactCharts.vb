@@ -245,4 +245,9 @@ Public Class frmImpactCharts
 
     End Sub
 
+    Private Function MyPointValueEvent(ByVal sender As ZedGraph.ZedGraphControl, ByVal pane As ZedGraph.GraphPane, _
+                                       ByVal curve As ZedGraph.CurveItem, ByVal iPt As Integer) As String
+        Return String.Empty
+    End Function
+
 End Class

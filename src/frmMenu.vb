@@ -645,6 +645,10 @@ Friend Class frmMenu
 
     End Sub
 
+    Private Sub picImageInner_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        m_PanStartPoint = New Point(e.X, e.Y)
+    End Sub
+
     Private Sub picImageInner_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBaseMap.MouseMove
 
         ' Show the position

@@ -273,7 +273,7 @@ Public Class frmOptions
                 End If
             End If
 
-        ElseIf cmbUnits.SelectedItem = sUnits(UnitsEnum.Imperial) Then
+        ElseIf cmbUnits.SelectedItem = sUnits(UnitsEnum.USC) Then
             ' Change units to Imperial
             Dim sImpRadiationUnits, sImpDistanceUnits As String
 
@@ -282,7 +282,7 @@ Public Class frmOptions
             lblRadiationUnits.Text = sImpRadiationUnits
             lblSolarRadiationUnits.Text = sImpRadiationUnits
             lblDistanceUnits.Text = sImpDistanceUnits
-            If sCurrentUnits <> sUnits(UnitsEnum.Imperial) Then
+            If sCurrentUnits <> sUnits(UnitsEnum.USC) Then
                 ' Changes values if the previous units were not Imperial
                 If txtMaximumRadiation.Text.Trim <> String.Empty Then
                     Dim radiation As Single

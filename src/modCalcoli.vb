@@ -264,4 +264,13 @@ Partial Module modCalcoli
 
     End Sub
 
+
+    Function rXTiltingBrzustowskiSommer(ByVal rCL As Single, ByVal rDc As Single) As Single
+        Return 0
+    End Function
+
+    Function rYTiltingBrzustowskiSommer(ByVal rCL As Single, ByVal rDc As Single) As Single
+        Return 0
+    End Function
+
 End Module

@@ -1507,4 +1507,35 @@ Module modConfiguration
         End Try
     End Function
 
+    ''' <summary>
+    ''' Puts the XML declaration first in the document.
+    ''' </summary>
+    Private Sub AddXmlDeclaration(ByVal xml_document As XmlDocument, ByVal version As String, _
+                                  ByVal encoding As String, ByVal standalone As String)
+        xml_document.InsertBefore(xml_document.CreateXmlDeclaration(version, encoding, standalone), _
+                                  xml_document.FirstChild)
+    End Sub
+
+    ''' <summary>
+    ''' Appends to parent a line break followed by indent spaces.
+    ''' </summary>
+    Private Sub AddXmlNewLine(ByVal xml_document As XmlDocument, ByVal parent As XmlNode, ByVal indent As Integer)
+        parent.AppendChild(xml_document.CreateWhitespace(vbCrLf & New String(" "c, indent)))
+    End Sub
+
+    ''' <summary>
+    ''' Creates the element, appends it to parent and returns it.
+    ''' </summary>
+    Private Function AddXmlElement(ByVal xml_document As XmlDocument, ByVal parent As XmlNode, _
+                                   ByVal name As String) As XmlElement
+        Dim xmlElement As XmlElement = xml_document.CreateElement(name)
+        parent.AppendChild(xmlElement)
+        Return xmlElement
+    End Function
+
+    Private Sub AddXmlAttribute(ByVal xml_document As XmlDocument, ByVal element As XmlElement, _
+                                ByVal name As String, ByVal value As String)
+        element.SetAttribute(name, value)
+    End Sub
+
 End Module

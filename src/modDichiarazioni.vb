@@ -41,6 +41,19 @@ Module modDichiarazioni
     Public ProgramInfo As ProgramInfo_str
 
     ''' <summary>
+    ''' The newest version found by the update check, read by frmVersion.
+    ''' </summary>
+    Public Structure ChkVrs_str
+        Dim sVersion As String
+        Dim sLocalPath As String
+        Dim sDescription As String
+        Dim sRemotePath As String
+        Dim sRemoteSetup As String
+        Dim bMaintenance As Boolean
+    End Structure
+    Public ChkVrs As ChkVrs_str
+
+    ''' <summary>
     ''' Built once from the executable's folder when the module is first used; the guide must sit in
     ''' a ug subfolder there.
     ''' </summary>

@@ -424,4 +424,14 @@ Module modUtilities
 
     End Function
 
+    ''' <summary>
+    ''' Enables or disables frmMenu's menu and tool strip (not its map) while a form that works on
+    ''' the map is open. Enabling refreshes them, so results calculated meanwhile become available.
+    ''' </summary>
+    Public Sub EnableMenu(ByVal bEnable As Boolean)
+        frmMenu.MainMenu1.Enabled = bEnable
+        frmMenu.ToolStrip1.Enabled = bEnable
+        If bEnable Then frmMenu.ManageMenuItems()
+    End Sub
+
 End Module

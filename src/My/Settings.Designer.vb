@@ -43,6 +43,18 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")> _
+        Public Property bShowRenew() As Boolean
+            Get
+                Return CType(Me("bShowRenew"), Boolean)
+            End Get
+            Set(ByVal value As Boolean)
+                Me("bShowRenew") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
