@@ -24,6 +24,7 @@ Public Class frmExportStack
             txtUTMZone.Enabled = Not KMLStackExport.bCentreLonLat
             txtUTMZone.Text = KMLStackExport.iUTMZone.ToString
             chkSouthernHemisphere.Enabled = Not KMLStackExport.bCentreLonLat
+            chkSouthernHemisphere.Checked = KMLStackExport.bSouthernHemisphere
             ' The button shows the stored colour as fully opaque, whatever alpha cColor holds.
             btnStackColor.BackColor = Color.FromArgb(KMLStackExport.cColor.R, KMLStackExport.cColor.G, KMLStackExport.cColor.B)
 
@@ -192,10 +193,7 @@ Public Class frmExportStack
 
         'exports stack as kml.
 
-        Dim oKMLstack As clsDrawStackKML
         Dim dlgSave As New System.Windows.Forms.SaveFileDialog
-        Dim pCentre As PointF
-        Dim exc As Exception
 
         dlgSave.Filter = "KML files|*.kml"
 
@@ -211,6 +209,19 @@ Public Class frmExportStack
         dlgSave = Nothing
         If KMLStackExport.sFile = String.Empty Then Exit Sub
 
+        WriteStackKML(bCreated)
+
+    End Sub
+
+    ''' <summary>
+    ''' Writes the stack KML to KMLStackExport.sFile, the file StackExportKML asked for.
+    ''' </summary>
+    Friend Sub WriteStackKML(ByRef bCreated As Boolean)
+
+        Dim oKMLstack As clsDrawStackKML
+        Dim pCentre As PointF
+        Dim exc As Exception
+
         Try
 
             GetCentreCoordinates(pCentre)
@@ -219,6 +230,7 @@ Public Class frmExportStack
             oKMLstack = New clsDrawStackKML
 
             oKMLstack.File = KMLStackExport.sFile
+            oKMLstack.Units = Options.Units
             oKMLstack.Centre = pCentre
             oKMLstack.CentreIsLonLat = KMLStackExport.bCentreLonLat
             oKMLstack.IsSouthernHemisphere = KMLStackExport.bSouthernHemisphere

@@ -245,9 +245,20 @@ Public Class frmImpactCharts
 
     End Sub
 
+    ''' <summary>
+    ''' The tooltip of a point: its distance and its thermal radiation or noise level, worded as
+    ''' frmMenu's fly-over label.
+    ''' </summary>
     Private Function MyPointValueEvent(ByVal sender As ZedGraph.ZedGraphControl, ByVal pane As ZedGraph.GraphPane, _
                                        ByVal curve As ZedGraph.CurveItem, ByVal iPt As Integer) As String
-        Return String.Empty
+        Dim pt As ZedGraph.PointPair = curve(iPt)
+        Dim sLabel As String = "Horizontal distance: " & pt.X.ToString("f1") & " " & sGetUnits(FlaresVariables.Distance.ToString()) & " - "
+        If bShowThermalRadiationChart Then
+            sLabel &= sPrepareLabel("Thermal radiation: ", FlaresVariables.ThermalRadiation.ToString, CSng(pt.Y), "f3")
+        ElseIf bShowNoiseLevelChart Then
+            sLabel &= sPrepareLabel("Noise level: ", FlaresVariables.Noise.ToString, CSng(pt.Y), "f1")
+        End If
+        Return sLabel
     End Function
 
 End Class

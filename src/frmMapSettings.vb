@@ -861,6 +861,24 @@ Public Class frmMapSettings
     ''' </summary>
     Private Sub ExportKML(ByRef bCreated As Boolean)
         Dim dlg As New SaveFileDialog
+
+        dlg.Filter = "KML files|*.kml"
+        If Trim(KMLExport.sFile) <> String.Empty Then dlg.FileName = KMLExport.sFile
+        If dlg.ShowDialog(Me) = DialogResult.OK Then
+            KMLExport.sFile = dlg.FileName
+            dlg = Nothing
+
+            If KMLExport.sFile = String.Empty Then Exit Sub
+
+            WriteKML(bCreated)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the legend bitmap and the KML circles to KMLExport.sFile, the file ExportKML asked
+    ''' for, from the radii in rRadii.
+    ''' </summary>
+    Friend Sub WriteKML(ByRef bCreated As Boolean)
         Dim c() As RGB_Tern_str
         Dim i As Integer
         Dim iTotLevels, iLevel As Integer
@@ -874,130 +892,121 @@ Public Class frmMapSettings
 
         Dim sLegend As String
 
-        dlg.Filter = "KML files|*.kml"
-        If Trim(KMLExport.sFile) <> String.Empty Then dlg.FileName = KMLExport.sFile
-        If dlg.ShowDialog(Me) = DialogResult.OK Then
-            KMLExport.sFile = dlg.FileName
-            dlg = Nothing
+        ' Prepare legend
+        sLegend = String.Empty
+        PrepareLegend(sLegend)
+        ' PrepareLegend returns an empty path on any failure, so no KML is written without its
+        ' legend bitmap.
+        If sLegend = String.Empty Then Exit Sub
 
-            If KMLExport.sFile = String.Empty Then Exit Sub
+        Try
 
-            ' Prepare legend
-            sLegend = String.Empty
-            PrepareLegend(sLegend)
-            ' PrepareLegend returns an empty path on any failure, so no KML is written without its
-            ' legend bitmap.
-            If sLegend = String.Empty Then Exit Sub
+            ' Starts at -1 so the first kept level grows each array to one element. Only
+            ' levels with a positive radius are copied, so these arrays can be shorter than
+            ' the level list.
+            iTotLevels = -1
+            rRadius = Nothing
+            rWidth = Nothing
+            c = Nothing
+            sCaption = Nothing
 
-            Try
+            If bShowThermalRadiationMap Then
 
-                ' Starts at -1 so the first kept level grows each array to one element. Only
-                ' levels with a positive radius are copied, so these arrays can be shorter than
-                ' the level list.
-                iTotLevels = -1
-                rRadius = Nothing
-                rWidth = Nothing
-                c = Nothing
-                sCaption = Nothing
-
-                If bShowThermalRadiationMap Then
-
-                    For i = 0 To iRadiationLevels - 1
-                        If rRadii(i) > 0 Then
-                            iTotLevels = iTotLevels + 1
-                            ReDim Preserve rRadius(iTotLevels)
-                            ReDim Preserve c(iTotLevels)
-                            ReDim Preserve rWidth(iTotLevels)
-                            ReDim Preserve sCaption(iTotLevels)
-                            rRadius(iTotLevels) = rRadii(i)
-                            c(iTotLevels) = RadiationLevels(i).LineColor
-                            rWidth(iTotLevels) = RadiationLevels(i).LineWidth
-                            ' Captions
-                            sCaption(iTotLevels) = String.Empty
-                            If RadiationLevels(i).ShowLabel Then
-                                If RadiationLevels(i).Caption <> String.Empty Then
-                                    sCaption(iTotLevels) = RadiationLevels(i).Caption
-                                Else
-                                    sCaption(iTotLevels) = RadiationLevels(i).Value.ToString
-                                End If
+                For i = 0 To iRadiationLevels - 1
+                    If rRadii(i) > 0 Then
+                        iTotLevels = iTotLevels + 1
+                        ReDim Preserve rRadius(iTotLevels)
+                        ReDim Preserve c(iTotLevels)
+                        ReDim Preserve rWidth(iTotLevels)
+                        ReDim Preserve sCaption(iTotLevels)
+                        rRadius(iTotLevels) = rRadii(i)
+                        c(iTotLevels) = RadiationLevels(i).LineColor
+                        rWidth(iTotLevels) = RadiationLevels(i).LineWidth
+                        ' Captions
+                        sCaption(iTotLevels) = String.Empty
+                        If RadiationLevels(i).ShowLabel Then
+                            If RadiationLevels(i).Caption <> String.Empty Then
+                                sCaption(iTotLevels) = RadiationLevels(i).Caption
+                            Else
+                                sCaption(iTotLevels) = RadiationLevels(i).Value.ToString
                             End If
                         End If
-                    Next
-                ElseIf bShowNoiseLevelMap Then
-                    For i = 0 To iNoiseLevels - 1
-                        If rRadii(i) > 0 Then
-                            iTotLevels = iTotLevels + 1
-                            ReDim Preserve rRadius(iTotLevels)
-                            ReDim Preserve c(iTotLevels)
-                            ReDim Preserve rWidth(iTotLevels)
-                            ReDim Preserve sCaption(iTotLevels)
-                            rRadius(iTotLevels) = rRadii(i)
-                            c(iTotLevels) = NoiseLevels(i).LineColor
-                            rWidth(iTotLevels) = NoiseLevels(i).LineWidth
-                            ' Captions
-                            sCaption(iTotLevels) = String.Empty
-                            If NoiseLevels(i).ShowLabel Then
-                                If NoiseLevels(i).Caption <> String.Empty Then
-                                    sCaption(iTotLevels) = NoiseLevels(i).Caption
-                                Else
-                                    sCaption(iTotLevels) = NoiseLevels(i).Value.ToString
-                                End If
+                    End If
+                Next
+            ElseIf bShowNoiseLevelMap Then
+                For i = 0 To iNoiseLevels - 1
+                    If rRadii(i) > 0 Then
+                        iTotLevels = iTotLevels + 1
+                        ReDim Preserve rRadius(iTotLevels)
+                        ReDim Preserve c(iTotLevels)
+                        ReDim Preserve rWidth(iTotLevels)
+                        ReDim Preserve sCaption(iTotLevels)
+                        rRadius(iTotLevels) = rRadii(i)
+                        c(iTotLevels) = NoiseLevels(i).LineColor
+                        rWidth(iTotLevels) = NoiseLevels(i).LineWidth
+                        ' Captions
+                        sCaption(iTotLevels) = String.Empty
+                        If NoiseLevels(i).ShowLabel Then
+                            If NoiseLevels(i).Caption <> String.Empty Then
+                                sCaption(iTotLevels) = NoiseLevels(i).Caption
+                            Else
+                                sCaption(iTotLevels) = NoiseLevels(i).Value.ToString
                             End If
                         End If
-                    Next
+                    End If
+                Next
 
 
-                End If
+            End If
 
-                Call GetCentreCoordinates(pCentre)
+            Call GetCentreCoordinates(pCentre)
 
-                draw = New clsDrawKMLCircles
-                With draw
-                    .File = KMLExport.sFile
-                    .Centre = pCentre
-                    .IsSouthernHemisphere = KMLExport.bSouthernHemisphere
-                    .CentreIsLonLat = KMLExport.bCentreLonLat
-                    .UTMZone = KMLExport.iUTMZone
-                    .Radiuses = rRadius
-                    .Colors = c
-                    .LegendCaptions = sCaption
-                    .Widths = rWidth
-                    .Title = String.Empty
-                    ' Legend
-                    .rXOverlay = 0
-                    .rYOverlay = 1
-                    .rXScreen = 0
-                    .rYScreen = 1
+            draw = New clsDrawKMLCircles
+            With draw
+                .File = KMLExport.sFile
+                .Centre = pCentre
+                .IsSouthernHemisphere = KMLExport.bSouthernHemisphere
+                .CentreIsLonLat = KMLExport.bCentreLonLat
+                .UTMZone = KMLExport.iUTMZone
+                .Radiuses = rRadius
+                .Colors = c
+                .LegendCaptions = sCaption
+                .Widths = rWidth
+                .Title = String.Empty
+                ' Legend
+                .rXOverlay = 0
+                .rYOverlay = 1
+                .rXScreen = 0
+                .rYScreen = 1
 
-                    .sLegendURL = sLegend
-                    .sLogoURL = "http://www.mapvendor.example/images/logo_ge.png"
-                    ' Camera
-                    .Altitude = 0
-                    .Range = 300
-                    .Heading = 0
-                    .Tilt = 0
+                .sLegendURL = sLegend
+                .sLogoURL = "http://www.mapvendor.example/images/logo_ge.png"
+                ' Camera
+                .Altitude = 0
+                .Range = 300
+                .Heading = 0
+                .Tilt = 0
 
-                    .Draw()
+                .Draw()
 
-                End With
-                draw = Nothing
+            End With
+            draw = Nothing
 
-                bCreated = True
+            bCreated = True
 
-                ' The edited settings are written back to the per-mode store only after a
-                ' successful export. A failure keeps the previous settings.
-                If bShowThermalRadiationMap Then
-                    KMLExportRadiation = KMLExport
-                ElseIf bShowNoiseLevelMap Then
-                    KMLExportNoise = KMLExport
-                End If
+            ' The edited settings are written back to the per-mode store only after a
+            ' successful export. A failure keeps the previous settings.
+            If bShowThermalRadiationMap Then
+                KMLExportRadiation = KMLExport
+            ElseIf bShowNoiseLevelMap Then
+                KMLExportNoise = KMLExport
+            End If
 
-            Catch exc As Exception
+        Catch exc As Exception
 
-                MessageBox.Show("Error exporting KML file '" & KMLExport.sFile & "'" & vbNewLine & exc.Message, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                bCreated = False
-            End Try
-        End If
+            MessageBox.Show("Error exporting KML file '" & KMLExport.sFile & "'" & vbNewLine & exc.Message, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bCreated = False
+        End Try
     End Sub
 
     ''' <summary>

@@ -645,8 +645,47 @@ Friend Class frmMenu
 
     End Sub
 
+    ''' <summary>
+    ''' Records where the left button went down for the panning in MouseMove. While the map is
+    ''' being scaled or the stack positioned, the click also fills the open form's pixel boxes.
+    ''' </summary>
     Private Sub picImageInner_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         m_PanStartPoint = New Point(e.X, e.Y)
+
+        If BaseMap.bScaling Then
+            ' The option buttons of frmSetMapCoordinates tell which point the click gives.
+            With frmSetMapCoordinates
+                If .optInitialPoint.Checked Then
+                    .txtXi_Pix.Text = e.X.ToString
+                    .txtYi_Pix.Text = e.Y.ToString
+                Else
+                    .txtXf_Pix.Text = e.X.ToString
+                    .txtYf_Pix.Text = e.Y.ToString
+                End If
+            End With
+        End If
+
+        If BaseMap.bStackPositioning Then
+            ' Map units as MouseMove computes them: through Single, then rounded by CInt.
+            Dim rX As Single = (e.X - BaseMap.PointIniPixels.X) * BaseMap.dScale + BaseMap.PointIniUnits.X
+            Dim rY As Single = (BaseMap.PointIniPixels.Y - e.Y) * BaseMap.dScale + BaseMap.PointIniUnits.Y
+            Dim iX As Integer = CInt(rX)
+            Dim iY As Integer = CInt(rY)
+            With frmStackCoordinates
+                .txtXPixels.Text = e.X.ToString
+                .txtYPixels.Text = e.Y.ToString
+                .txtX.Text = iX.ToString
+                .txtY.Text = iY.ToString
+            End With
+            ' The marker follows the choices still open in frmStackCoordinates, centred on the
+            ' click as PlaceStackMarker centres it on the stack.
+            If TemporaryMarker.bShow Then
+                Dim iSize As Integer = TemporaryMarker.iSize
+                m_Markers.Clear()
+                m_Markers.Add(New Rectangle(e.X - iSize \ 2, e.Y - iSize \ 2, iSize, iSize))
+                picBaseMap.Invalidate()
+            End If
+        End If
     End Sub
 
     Private Sub picImageInner_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBaseMap.MouseMove
