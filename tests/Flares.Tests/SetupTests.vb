@@ -1,0 +1,22 @@
+''' <summary>
+''' modSetup: the unit tables, and the unit labels of the calculation forms.
+''' </summary>
+<Collection("Flares")>
+Public Class SetupTests
+
+    <Fact>
+    Public Sub EveryVariableRoundTripsThroughTheTablesAndShowsItsUSCUnit()
+        StartBehindLicence()
+        Assert.Equal(3.28084, CDbl(UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString))), 5)
+        For Each v As FlaresVariables In [Enum].GetValues(GetType(FlaresVariables))
+            If v = FlaresVariables.Energy Then Continue For
+            Dim sSI As String = VariableUnitsTable(v.ToString).ToString
+            Dim rFactor As Single = CSng(UnitsConversionTable(sSI))
+            Assert.Equal(12.5F, CSng(CSng(12.5F * rFactor) / rFactor), 3)
+            Options.Units = UnitsEnum.USC
+            Assert.Equal("Value 12.5 " & UnitsCorrespondenceTable(sSI).ToString, sPrepareLabel("Value", v.ToString, 12.5F, "f1"))
+            Options.Units = UnitsEnum.SI
+        Next
+    End Sub
+
+End Class
