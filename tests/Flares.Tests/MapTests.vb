@@ -1,0 +1,203 @@
+''' <summary>
+''' Base map, stack position, contour levels, KML export and charts.
+''' </summary>
+<Collection("Flares")>
+Public Class MapTests
+
+    Private Shared ReadOnly Property Forms As Global.Flares.My.MyProject.MyForms
+        Get
+            Return Global.Flares.My.MyProject.Forms
+        End Get
+    End Property
+
+    Private Shared Function CallPrivate(ByVal o As Object, ByVal sName As String, ByVal ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(sName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o, args)
+    End Function
+
+    Private Shared Function NewFolder() As String
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "flares-map-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(sDir)
+        Return sDir
+    End Function
+
+    ''' <summary>
+    ''' Runs the action, closing each message box it opens (under Mono a form of the application),
+    ''' and returns their texts.
+    ''' </summary>
+    Private Shared Function MessagesClosed(ByVal action As Action) As List(Of String)
+        Dim sTexts As New List(Of String)
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                                       sTexts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                       f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+        Return sTexts
+    End Function
+
+    ''' <summary>The vertices (easting, northing) of each ring in a KML file, in file order.</summary>
+    Private Shared Function KMLRings(ByVal sFile As String) As List(Of Double()())
+        Dim rings As New List(Of Double()())
+        For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(File.ReadAllText(sFile), "<coordinates>\s*(.*?)\s*</coordinates>", Text.RegularExpressions.RegexOptions.Singleline)
+            rings.Add(m.Groups(1).Value.Split(" "c).Select(Function(s) s.Split(","c).Select(Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)).ToArray()).ToArray())
+        Next
+        Return rings
+    End Function
+
+    <Fact>
+    Public Sub WorldFileGeoreferencesTheMap()
+        StartBehindLicence()
+        Dim sDir As String = NewFolder()
+        Using bmp As New Drawing.Bitmap(200, 100)
+            bmp.Save(Path.Combine(sDir, "site.png"), Drawing.Imaging.ImageFormat.Png)
+        End Using
+        File.WriteAllLines(Path.Combine(sDir, "site.pgw"), {"2", "0", "0", "-2", "500000", "4500000"})
+        BaseMap = New BaseMap_str With {.sFile = Path.Combine(sDir, "site.png")}
+
+        CallPrivate(Forms.frmMenu, "ShowImageMap")
+
+        Assert.True(BaseMap.bGeoreferenced)
+        Assert.Equal(2.0, BaseMap.dScale)
+        Assert.Equal(New Drawing.Point(0, 100), BaseMap.PointIniPixels)
+        Assert.Equal(New Drawing.Point(500000, 4499800), BaseMap.PointIniUnits)
+        Assert.Equal(New Drawing.Point(200, 0), BaseMap.PointFinPixels)
+        Assert.Equal(New Drawing.Point(500400, 4500000), BaseMap.PointFinUnits)
+        Assert.Equal("Scale: 2.00000 Meters/pixel", Forms.frmMenu.lblScale.Text)
+
+        File.WriteAllLines(Path.Combine(sDir, "site.pgw"), {"2", "0.5", "0", "-2", "500000", "4500000"})
+        BaseMap = New BaseMap_str With {.sFile = Path.Combine(sDir, "site.png")}
+        Assert.Equal({"Error reading world file: rotation is not allowed."}, MessagesClosed(Sub() CallPrivate(Forms.frmMenu, "ShowImageMap")))
+        Assert.False(BaseMap.bGeoreferenced)
+        Assert.Equal(0.0, BaseMap.dScale)
+    End Sub
+
+    <Fact>
+    Public Sub ClicksOnTheMapSetItsCoordinatesAndPlaceTheStack()
+        StartBehindLicence()
+        BaseMap = New BaseMap_str With {.StackMarker = New Marker_str With {.bShow = True, .iSize = 5}}
+        Forms.frmMenu.picBaseMap.Image = New Drawing.Bitmap(200, 100)
+        Dim ClickAt = Sub(x As Integer, y As Integer) GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.frmMenu.picBaseMap, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+
+        With Forms.frmSetMapCoordinates
+            .Show()
+            ClickAt(0, 100)
+            .optFinalPoint.Checked = True
+            ClickAt(30, 60)
+            .txtXi_Units.Text = "1000" : .txtYi_Units.Text = "2000"
+            .txtXf_Units.Text = "1150" : .txtYf_Units.Text = "2200"
+            Assert.Equal({"0", "100", "30", "60"}, { .txtXi_Pix.Text, .txtYi_Pix.Text, .txtXf_Pix.Text, .txtYf_Pix.Text})
+            .btnOk.PerformClick()
+        End With
+        Assert.Equal(New Drawing.Point(30, 60), BaseMap.PointFinPixels)
+        Assert.Equal(5.0, BaseMap.dScale)
+
+        With Forms.frmStackCoordinates
+            .Show()
+            ClickAt(50, 60)
+            Assert.Equal(New Drawing.Rectangle(48, 58, 5, 5), Forms.frmMenu.m_Markers.Single())
+            .btnOk.PerformClick()
+        End With
+        Assert.Equal(New Drawing.Point(50, 60), BaseMap.PointStackPixels)
+        Assert.Equal(New Drawing.Point(1250, 2200), BaseMap.PointStackUnits)
+    End Sub
+
+    <Fact>
+    Public Sub NoiseLevelsExportAsKMLCirclesWithTheirLegend()
+        StartBehindLicence()
+        Dim sFile As String = Path.Combine(NewFolder(), "noise.kml")
+        bShowThermalRadiationMap = False
+        bShowNoiseLevelMap = True
+        With AcousticImpact
+            .iStepsNumber = 1
+            .rNoise = {100, 90}
+            .rNoise30m = 100
+            .rStackHeight = 40
+            .rCalculationHeight = 0
+        End With
+        NoiseLevels = {New Level_str With {.Value = 70}, New Level_str With {.Value = 80}}
+        iNoiseLevels = 2
+        KMLExportNoise = New KMLExport_str With {.sFile = sFile, .pCentre = New Drawing.PointF(500000, 4500000), .iUTMZone = 32}
+
+        Using frm As New frmMapSettings
+            frm.Show()
+            CallPrivate(frm, "AssignLevels")
+            CallPrivate(frm, "FindDistancesNoise", True, False)
+            Dim bCreated As Boolean
+            frm.WriteKML(bCreated)
+            Assert.True(bCreated)
+        End Using
+
+        Assert.True(File.Exists(Path.ChangeExtension(sFile, ".bmp")))
+        ' Ranges 30 * 10^(30/20) and 30 * 10^(20/20) m from the stack top 40 m up: 948 and 297 m
+        ' on the ground, around the stack moved by up to 60 m (the evaluation copy's offset).
+        Dim rings As List(Of Double()()) = KMLRings(sFile)
+        Assert.Equal(2, rings.Count)
+        For i As Integer = 0 To 1
+            Dim e0, n0, e18, n18 As Double
+            GeogToUTM(rings(i)(0)(1), rings(i)(0)(0), e0, n0, 32)
+            GeogToUTM(rings(i)(18)(1), rings(i)(18)(0), e18, n18, 32)
+            Assert.Equal({948.0, 297.0}(i), Math.Sqrt((e0 - e18) ^ 2 + (n0 - n18) ^ 2) / 2, 0)
+            Assert.InRange((e0 + e18) / 2, 500000, 500060)
+            Assert.InRange((n0 + n18) / 2, 4500000, 4500060)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub StackKMLHeightIsInMetresInBothUnitSystems()
+        StartBehindLicence()
+        KMLStackExport = New KMLExport_str With {.sFile = Path.Combine(NewFolder(), "stack.kml"), .pCentre = New Drawing.PointF(500000, 4500000), .iUTMZone = 32, .bSouthernHemisphere = True}
+        Dim StackHeight = Function() As Double
+                              Using frm As New frmExportStack
+                                  frm.Show()
+                                  Assert.True(frm.chkSouthernHemisphere.Checked)
+                                  Dim bCreated As Boolean
+                                  frm.WriteStackKML(bCreated)
+                                  Assert.True(bCreated)
+                              End Using
+                              Return KMLRings(KMLStackExport.sFile)(0)(0)(2)
+                          End Function
+        Sizing.rDiameter = 2
+        Sizing.rHeight = 30
+        Assert.Equal(30.0, StackHeight(), 3)
+        Options.Units = UnitsEnum.USC
+        Sizing.rDiameter = 6.56168
+        Sizing.rHeight = 98.4252
+        Assert.Equal(30.0, StackHeight(), 3)
+    End Sub
+
+    <Fact>
+    Public Sub ChartPointsShowTheirDistanceAndValue()
+        StartBehindLicence()
+        With ThermalImpact
+            .iStepsNumber = 2
+            .rDistances = {10, 20}
+            .rRadiation = {5.5, 2.25}
+            .rFinalDistance = 20
+        End With
+        With AcousticImpact
+            .iStepsNumber = 2
+            .rDistances = {10, 20}
+            .rNoise = {90, 84.5}
+            .rFinalDistance = 20
+        End With
+        Dim Tip = Function() As String
+                      Using frm As New frmImpactCharts
+                          frm.Show()
+                          Dim ctl As ZedGraph.ZedGraphControl = frm.ZedGraphControl1
+                          Dim handler = CType(GetType(ZedGraph.ZedGraphControl).GetField("PointValueEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(ctl), ZedGraph.ZedGraphControl.PointValueHandler)
+                          Return handler(ctl, ctl.GraphPane, ctl.GraphPane.CurveList(0), 1)
+                      End Using
+                  End Function
+        bShowThermalRadiationChart = True
+        bShowNoiseLevelChart = False
+        Assert.Equal("Horizontal distance: 20.0 m - Thermal radiation:  2.250 kW/m2", Tip())
+        bShowThermalRadiationChart = False
+        bShowNoiseLevelChart = True
+        Assert.Equal("Horizontal distance: 20.0 m - Noise level:  84.5 dB", Tip())
+    End Sub
+
+End Class
