@@ -192,7 +192,7 @@ Public Class clsRadiation
         Else
             Dim rRapVel As Single = m_ExitSpeed / m_WindSpeed
             Dim rEsR As Single = m_ExplosiveLimit * rRapVel * (m_MolecularMass / m_AirMolecularMass)
-            Dim rDefR As Single = CSng(m_StackDiameter * rRapVel * Math.Sqrt(m_AirTemperature * m_MolecularMass / m_FlowingTemperature))
+            Dim rDefR As Single = CSng(m_StackDiameter * rRapVel * Math.Sqrt(m_AirTemperature * m_MolecularMass / (m_AirMolecularMass * m_FlowingTemperature)))
             m_RadiantPointD = rXTiltingBrzustowskiSommer(rEsR, rDefR)
             rAng = rYTiltingBrzustowskiSommer(rEsR, rDefR)
         End If
@@ -258,7 +258,7 @@ Public Class clsRadiation
         Else
             Dim rSpeedRatio As Single = m_ExitSpeed / m_WindSpeed
             Dim rES_r As Single = m_ExplosiveLimit * rSpeedRatio * (m_MolecularMass / m_AirMolecularMass)
-            Dim rDef_r As Single = CSng(m_StackDiameter * rSpeedRatio * Math.Sqrt(m_AirTemperature * m_MolecularMass / m_FlowingTemperature))
+            Dim rDef_r As Single = CSng(m_StackDiameter * rSpeedRatio * Math.Sqrt(m_AirTemperature * m_MolecularMass / (m_AirMolecularMass * m_FlowingTemperature)))
             m_RadiantPointD = rXTiltingBrzustowskiSommer(rES_r, rDef_r)
             rAng = rYTiltingBrzustowskiSommer(rES_r, rDef_r)
         End If

@@ -227,7 +227,7 @@ Public Class clsSizing
             WindSpeed = m_ExitSpeed / m_DesignWindSpeed
             ucf = m_ExplosiveLimit * WindSpeed * (m_MolecularMass / m_AirMolecularMass)
             ' Air temperature is used only here.
-            Dc = CSng(m_StackDiameter * WindSpeed * System.Math.Sqrt(m_AirTemperature * m_MolecularMass / m_FlowingTemperature))
+            Dc = CSng(m_StackDiameter * WindSpeed * System.Math.Sqrt(m_AirTemperature * m_MolecularMass / (m_AirMolecularMass * m_FlowingTemperature)))
 
             m_HorizontalDistanceToFlameCentre = rXTiltingBrzustowskiSommer(ucf, Dc)
             m_VerticalDistanceToFlameCentre = rYTiltingBrzustowskiSommer(ucf, Dc)

@@ -382,11 +382,11 @@ Friend Class frmDimensionamento
 		Sizing.rRatioCp = CSng(txtRatioCp.Text)
 
         Sizing.sFlaredGas = cmbGas.Text
+        Sizing.bFractionFromGasAndDiameter = chkFractionRadiated.Checked
 
-		' Parsed from the displayed "f3" text, so this is the converted, rounded diameter. On
-		' success it is later replaced by the computed stack diameter.
+		' Parsed from the displayed "f3" text, so this is the converted, rounded diameter.
 		If Not (Sizing.sFlaredGas = sGases(0)) Then
-			Sizing.rDiameter = CSng(cmbBurnerDiameter.SelectedItem)
+			Sizing.rBurnerDiameter = CSng(cmbBurnerDiameter.SelectedItem)
 		End If
 
 		Sizing.rFractionRadiated = CSng(txtFractionRadiated.Text)

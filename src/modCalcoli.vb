@@ -265,12 +265,31 @@ Partial Module modCalcoli
     End Sub
 
 
+    ''' <summary>
+    ''' Brzustowski and Sommer: the lean limit lies S/Dc = 2.04 * rCL^-1.03 from the tip along the
+    ''' jet axis y/Dc = 2.05 * (x/Dc)^0.28, and the flame centre is the point of that axis halfway
+    ''' there, at S/2 from the tip. Returns its downwind distance, found by bisection, in the unit
+    ''' of rDc. For example, rCL 0.216 and rDc 10.1 give about 39.6.
+    ''' </summary>
     Function rXTiltingBrzustowskiSommer(ByVal rCL As Single, ByVal rDc As Single) As Single
-        Return 0
+        Dim dHalf As Double = 1.02 * rCL ^ -1.03
+        Dim dLow As Double = 0
+        Dim dHigh As Double = dHalf
+        Dim dX As Double
+        Dim iCounter As Int16
+        For iCounter = 1 To 60
+            dX = (dLow + dHigh) / 2
+            If dX * dX + (2.05 * dX ^ 0.28) ^ 2 < dHalf * dHalf Then dLow = dX Else dHigh = dX
+        Next iCounter
+        Return CSng(dX * rDc)
     End Function
 
+    ''' <summary>
+    ''' Rise of the same flame centre above the tip, on the jet axis y/Dc = 2.05 * (x/Dc)^0.28. For
+    ''' example, rCL 0.216 and rDc 10.1 give about 30.4.
+    ''' </summary>
     Function rYTiltingBrzustowskiSommer(ByVal rCL As Single, ByVal rDc As Single) As Single
-        Return 0
+        Return CSng(2.05 * (rXTiltingBrzustowskiSommer(rCL, rDc) / rDc) ^ 0.28 * rDc)
     End Function
 
 End Module
