@@ -82,6 +82,82 @@ Module modSetup
 
         Sizing.rTransmissivity = 1
 
+        'Map defaults the loader also uses: a stack marker size in the 1 to 10 list, and unset
+        'KML centres (at or below -181, -91)
+        BaseMap.StackMarker.iSize = 1
+        With KMLExportRadiation
+            .bCentreLonLat = True
+            .iUTMZone = -1
+            .pCentre = New PointF(-200, -200)
+        End With
+        KMLExportNoise = KMLExportRadiation
+        KMLStackExport = KMLExportRadiation
+
+        'Flare-gas components: name (part of an XML element name), molar weight g/mol, lower
+        'heating value kJ/mol, explosive limits vol %, C, H, O, N, S atoms, VOC
+        iStreamSubstances = 0
+        AddStreamSubstance("Methane", 16.043, 802.6, 5.0, 15.0, 1, 4, 0, 0, 0, False)
+        AddStreamSubstance("Ethane", 30.069, 1428.6, 3.0, 12.4, 2, 6, 0, 0, 0, False)
+        AddStreamSubstance("Propane", 44.096, 2043.1, 2.1, 9.5, 3, 8, 0, 0, 0, True)
+        AddStreamSubstance("Butane", 58.122, 2657.3, 1.8, 8.4, 4, 10, 0, 0, 0, True)
+        AddStreamSubstance("Isobutane", 58.122, 2648.9, 1.8, 8.4, 4, 10, 0, 0, 0, True)
+        AddStreamSubstance("Pentane", 72.149, 3272.0, 1.4, 7.8, 5, 12, 0, 0, 0, True)
+        AddStreamSubstance("Hexane", 86.175, 3886.7, 1.1, 7.5, 6, 14, 0, 0, 0, True)
+        AddStreamSubstance("Ethylene", 28.053, 1323.2, 2.7, 36.0, 2, 4, 0, 0, 0, True)
+        AddStreamSubstance("Propylene", 42.08, 1926.0, 2.0, 11.1, 3, 6, 0, 0, 0, True)
+        AddStreamSubstance("Butylene", 56.106, 2540.8, 1.6, 10.0, 4, 8, 0, 0, 0, True)
+        AddStreamSubstance("Acetylene", 26.037, 1257.1, 2.5, 100.0, 2, 2, 0, 0, 0, True)
+        AddStreamSubstance("Benzene", 78.112, 3169.5, 1.2, 7.8, 6, 6, 0, 0, 0, True)
+        AddStreamSubstance("Hydrogen", 2.016, 241.8, 4.0, 75.0, 0, 2, 0, 0, 0, False)
+        AddStreamSubstance("Carbon_monoxide", 28.01, 283.0, 12.5, 74.0, 1, 0, 1, 0, 0, False)
+        AddStreamSubstance("Hydrogen_sulfide", 34.081, 518.0, 4.0, 44.0, 0, 2, 0, 0, 1, False)
+        AddStreamSubstance("Carbon_dioxide", 44.01, 0, 0, 0, 1, 0, 2, 0, 0, False)
+        AddStreamSubstance("Nitrogen", 28.013, 0, 0, 0, 0, 0, 0, 2, 0, False)
+        AddStreamSubstance("Oxygen", 31.999, 0, 0, 0, 0, 0, 2, 0, 0, False)
+        AddStreamSubstance("Water", 18.015, 0, 0, 0, 0, 2, 1, 0, 0, False)
+
+        'Air: FrmFlueGas takes N2 at index 0 and O2 at index 1
+        iAirSubstances = 2
+        ReDim AirSubstances(iAirSubstances - 1)
+        AirSubstances(0).sName = "N2" : AirSubstances(0).rMolarWeight = 28.013 : AirSubstances(0).rVolumePercent = 79
+        AirSubstances(1).sName = "O2" : AirSubstances(1).rMolarWeight = 31.999 : AirSubstances(1).rVolumePercent = 21
+
+        'Flue gas, in the order FrmFlueGas fills it
+        iFlueGasSubstances = 5
+        ReDim FlueGasSubstances(iFlueGasSubstances - 1)
+        Dim sFlueGas() As String = {"N2", "CO2", "O2", "H2O", "SO2"}
+        Dim rFlueGasMolarWeight() As Single = {28.013, 44.01, 31.999, 18.015, 64.066}
+        For i As Integer = 0 To iFlueGasSubstances - 1
+            FlueGasSubstances(i).sName = sFlueGas(i)
+            FlueGasSubstances(i).rMolarWeight = rFlueGasMolarWeight(i)
+        Next
+
+        'AP-42 13.5 flare factors in lb/MMBtu, as g/s per kW of heat release (453.592 g/lb,
+        '1055056 kJ/MMBtu)
+        With Stream
+            .rNOX_EF = 0.068 * 453.592 / 1055056
+            .rCO_EF = 0.37 * 453.592 / 1055056
+            .rVOC_EF = 0.14 * 453.592 / 1055056
+            .bUseAP42_VOC = True
+            .rVOCDestructionEfficiency = 98
+        End With
+
+    End Sub
+
+    Private Sub AddStreamSubstance(ByVal sName As String, ByVal rMolarWeight As Single, ByVal rLowerHeatValue As Single, _
+                                   ByVal rLEL As Single, ByVal rUEL As Single, ByVal rC As Single, ByVal rH As Single, _
+                                   ByVal rO As Single, ByVal rN As Single, ByVal rS As Single, ByVal bIsVOC As Boolean)
+        ReDim Preserve StreamSubstances(iStreamSubstances)
+        With StreamSubstances(iStreamSubstances)
+            .sName = sName
+            .rMolarWeight = rMolarWeight
+            .rLowerHeatValue = rLowerHeatValue
+            .rLowerExplosiveLimit = rLEL
+            .rUpperExplosiveLimit = rUEL
+            .rC_Atoms = rC : .rH_Atoms = rH : .rO_Atoms = rO : .rN_Atoms = rN : .rS_Atoms = rS
+            .bIsVOC = bIsVOC
+        End With
+        iStreamSubstances += 1
     End Sub
 
     Private Sub AddUnit(ByVal sSI As String, ByVal sUSC As String, ByVal dFactor As Double)
