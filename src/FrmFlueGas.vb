@@ -474,9 +474,9 @@ Public Class frmFlueGas
             ' input value.
             Me.rMassFlowRate_SI = Stream.rMassFlowRate
         Else
-            ' The table factor multiplies to reach SI. Transform2USC and btnDefault divide by the
+            ' The table factor divides to reach SI. Transform2USC and btnDefault multiply by the
             ' same entries to go back.
-            Me.rMassFlowRate_SI = Stream.rMassFlowRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.MassFlowRate.ToString))
+            Me.rMassFlowRate_SI = Stream.rMassFlowRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.MassFlowRate.ToString))
         End If
 
         'Set air molar weight if allowed
@@ -829,12 +829,12 @@ Public Class frmFlueGas
             rO2_Missing = rO2_Needed - Stream.rO_Mols
 
             'Oxygen in air
-            rO2_FromAir = rO2_Needed * (Stream.rExcessAir * 0.01)
+            rO2_FromAir = rO2_Missing * (Stream.rExcessAir * 0.01)
             ' rO2_FromAir is only the excess oxygen, in atoms, and it leaves the flare unreacted.
             ' Nitrogen atoms follow from all oxygen supplied times the air N2/O2 ratio. For
             ' methane with 10% excess and 79/21 air: 0.4 excess O atoms and (4 + 0.4) * 3.762 =
             ' 16.55 N atoms.
-            rN2_FromAir = (rO2_Needed + rO2_FromAir) * rN2O2_AirRatio
+            rN2_FromAir = (rO2_Missing + rO2_FromAir) * rN2O2_AirRatio
             '
             'Now we can easily calculate amounts for interested substances
             FlueGasSubstances(0).rMols = (rN2_FromAir + Stream.rN_Mols) * 0.5
@@ -1055,7 +1055,7 @@ Public Class frmFlueGas
     End Sub
 
     ''' <summary>
-    ''' This converts in place from SI by dividing by the table factor, so it must run once per
+    ''' This converts in place from SI by multiplying by the table factor, so it must run once per
     ''' calculation. Stream.rMassFlowRate and the stack parameters are left untouched.
     ''' </summary>
     Private Sub Transform2USC()
@@ -1064,49 +1064,49 @@ Public Class frmFlueGas
         'output of a previous routine still in SI
         '
         'Mass flow rate
-        FlueGas.rMassFlowRate = FlueGas.rMassFlowRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.MassFlowRate.ToString))
+        FlueGas.rMassFlowRate = FlueGas.rMassFlowRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.MassFlowRate.ToString))
         'Normal density
-        FlueGas.rNormalDensity = FlueGas.rNormalDensity / UnitsConversionTable(VariableUnitsTable(FlaresVariables.NormalDensity.ToString))
+        FlueGas.rNormalDensity = FlueGas.rNormalDensity * UnitsConversionTable(VariableUnitsTable(FlaresVariables.NormalDensity.ToString))
         'Normal volume flow rate
-        FlueGas.rVolumeFlowRate = FlueGas.rVolumeFlowRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.VolumeFlowRate.ToString))
+        FlueGas.rVolumeFlowRate = FlueGas.rVolumeFlowRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.VolumeFlowRate.ToString))
         'Dry volume flow rate @ Reference O2
-        FlueGas.rVolumeFlowRateDry = FlueGas.rVolumeFlowRateDry / UnitsConversionTable(VariableUnitsTable(FlaresVariables.VolumeFlowRate.ToString))
-        FlueGas.rVolumeFlowRateDryO2Ref = FlueGas.rVolumeFlowRateDryO2Ref / UnitsConversionTable(VariableUnitsTable(FlaresVariables.VolumeFlowRate.ToString))
+        FlueGas.rVolumeFlowRateDry = FlueGas.rVolumeFlowRateDry * UnitsConversionTable(VariableUnitsTable(FlaresVariables.VolumeFlowRate.ToString))
+        FlueGas.rVolumeFlowRateDryO2Ref = FlueGas.rVolumeFlowRateDryO2Ref * UnitsConversionTable(VariableUnitsTable(FlaresVariables.VolumeFlowRate.ToString))
         'SO2 concentration
-        FlueGas.rSO2_Concentration = FlueGas.rSO2_Concentration / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
+        FlueGas.rSO2_Concentration = FlueGas.rSO2_Concentration * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
         'Dry SO2 concentration
-        FlueGas.rSO2_ConcentrationDry = FlueGas.rSO2_ConcentrationDry / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
+        FlueGas.rSO2_ConcentrationDry = FlueGas.rSO2_ConcentrationDry * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
         'Dry SO2 concentration @ Reference O2
-        FlueGas.rSO2_ConcentrationDryO2Ref = FlueGas.rSO2_ConcentrationDryO2Ref / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
+        FlueGas.rSO2_ConcentrationDryO2Ref = FlueGas.rSO2_ConcentrationDryO2Ref * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
         'SO2 emission rate
-        FlueGas.rSO2_EmissionRate = FlueGas.rSO2_EmissionRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
+        FlueGas.rSO2_EmissionRate = FlueGas.rSO2_EmissionRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
         'NOX emission rate
-        FlueGas.rNOX_EmissionRate = FlueGas.rNOX_EmissionRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
+        FlueGas.rNOX_EmissionRate = FlueGas.rNOX_EmissionRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
         'Dry NOX concentration @ reference O2
-        FlueGas.rNOX_ConcentrationDryO2Ref = FlueGas.rNOX_ConcentrationDryO2Ref / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
+        FlueGas.rNOX_ConcentrationDryO2Ref = FlueGas.rNOX_ConcentrationDryO2Ref * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
         'CO emission rate
-        FlueGas.rCO_EmissionRate = FlueGas.rCO_EmissionRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
+        FlueGas.rCO_EmissionRate = FlueGas.rCO_EmissionRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
         'Dry CO concentration @ reference O2
-        FlueGas.rCO_ConcentrationDryO2Ref = FlueGas.rCO_ConcentrationDryO2Ref / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
+        FlueGas.rCO_ConcentrationDryO2Ref = FlueGas.rCO_ConcentrationDryO2Ref * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
         'VOC emission rate
-        FlueGas.rVOC_EmissionRate = FlueGas.rVOC_EmissionRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
+        FlueGas.rVOC_EmissionRate = FlueGas.rVOC_EmissionRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
         'Dry VOC concentration @ reference O2
-        FlueGas.rVOC_ConcentrationDryO2Ref = FlueGas.rVOC_ConcentrationDryO2Ref / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
+        FlueGas.rVOC_ConcentrationDryO2Ref = FlueGas.rVOC_ConcentrationDryO2Ref * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
         'Soot emission rate
-        FlueGas.rPM_EmissionRate = FlueGas.rPM_EmissionRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
+        FlueGas.rPM_EmissionRate = FlueGas.rPM_EmissionRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.EmissionRate.ToString))
         'Soot concentration @ reference O2
-        FlueGas.rPM_ConcentrationDryO2Ref = FlueGas.rPM_ConcentrationDryO2Ref / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
+        FlueGas.rPM_ConcentrationDryO2Ref = FlueGas.rPM_ConcentrationDryO2Ref * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Concentration.ToString))
 
 
         '*** Section B ***
         'VOC mass flow rate
-        Stream.rVOC_MassFlowRate = Stream.rVOC_MassFlowRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.MassFlowRate.ToString))
+        Stream.rVOC_MassFlowRate = Stream.rVOC_MassFlowRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.MassFlowRate.ToString))
         'Heat release
-        Stream.rHeatRelease = Stream.rHeatRelease / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Power.ToString))
+        Stream.rHeatRelease = Stream.rHeatRelease * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Power.ToString))
         'Normal density
-        Stream.rNormalDensity = Stream.rNormalDensity / UnitsConversionTable(VariableUnitsTable(FlaresVariables.NormalDensity.ToString))
+        Stream.rNormalDensity = Stream.rNormalDensity * UnitsConversionTable(VariableUnitsTable(FlaresVariables.NormalDensity.ToString))
         'Volume flow rate
-        Stream.rVolumeFlowRate = Stream.rVolumeFlowRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.VolumeFlowRate.ToString))
+        Stream.rVolumeFlowRate = Stream.rVolumeFlowRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.VolumeFlowRate.ToString))
 
     End Sub
 
@@ -1426,7 +1426,7 @@ Public Class frmFlueGas
     End Sub
 
     ''' <summary>
-    ''' The defaults are in SI and are divided by the table factors for USC. The radiated percent is
+    ''' The defaults are in SI and are multiplied by the table factors for USC. The radiated percent is
     ''' dimensionless and stays 55.
     ''' </summary>
     Private Sub btnDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click
@@ -1439,9 +1439,9 @@ Public Class frmFlueGas
 
         'Transform from SI to USC if required
         If Options.Units = UnitsEnum.USC Then
-            rTempStack = rTempStack / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Temperature.ToString))
-            rTempAmbient = rTempAmbient / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Temperature.ToString))
-            rVelocity = rVelocity / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString))
+            rTempStack = rTempStack * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Temperature.ToString))
+            rTempAmbient = rTempAmbient * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Temperature.ToString))
+            rVelocity = rVelocity * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString))
         End If
 
         'Percent lost by radiation

@@ -89,9 +89,7 @@ Friend Class frmImpattoAcustico
         AcousticImpact.rInitialDistance = CType(txtDistanzaIniziale.Text, Single)
         AcousticImpact.rStep = CType(txtPassoCalcolo.Text, Single)
         AcousticImpact.iStepsNumber = CType(txtNPassi.Text, Integer)
-        ' CType to Integer rounds the text, so a decimal calculation height is stored as a whole
-        ' number.
-        AcousticImpact.rCalculationHeight = CType(txtCalculationHeight.Text, Integer)
+        AcousticImpact.rCalculationHeight = CType(txtCalculationHeight.Text, Single)
 
         ' The last distance sits (steps - 1) steps past the first. For example, initial 10 m, step
         ' 5 m and 20 steps give 10 + 19 * 5 = 105 m.
