@@ -49,7 +49,6 @@ Public Class FlueGasNoiseTests
     <Fact>
     Public Sub NoiseAt30mFallsWithDistanceInSIAndUSC()
         TestSetup.StartBehindLicence()
-        Options.sTemporaryFilesFolder = Path.GetTempPath()
         Dim rC As Double = 91.2 * Math.Sqrt(1.4 * 500 / 29)
         Dim rL30 As Double = 39.9989 + 10 * Math.Log10(36000 * rC * rC / 7200)
         Dim oSI As clsNoise = RunNoise(36000, 500, 30, 2.0)
@@ -70,7 +69,7 @@ Public Class FlueGasNoiseTests
         For i As Integer = 0 To 3
             Assert.Equal(rLevels(i), oUSC.NoiseLevel(i), 2)
         Next
-        Assert.Equal(120 * 3.28084, oUSC.Distances(3), 1)
+        Assert.Equal(120 * 3.28084, AcousticImpact.rDistances(3), 1)
         Assert.Equal(rC * 3.28084, oUSC.CSound, 0)
     End Sub
 
