@@ -12,6 +12,9 @@ Friend Class frmImpattoAcustico
 
     Private Sub frmImpattoAcustico_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         InitialiseControls()
+        ' Show() disposes this form on closing, and the next default instance starts from the SI
+        ' designer labels.
+        ChangeLabelsUnits()
 
         FillTextField(txtAltezzaCamino, AcousticImpact.rStackHeight)
         FillTextField(txtFlussoMassa, AcousticImpact.rFlowRate)

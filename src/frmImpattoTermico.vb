@@ -8,6 +8,9 @@ Friend Class frmImpattoTermico
     Private Sub frmImpattoTermico_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         InitialiseControls()
+        ' Show() disposes this form on closing, and the next default instance starts from the SI
+        ' designer labels.
+        ChangeLabelsUnits()
 
         Dim bEnable As Boolean
         ' The extra emission, environment and stack-diameter fields are used only by the

@@ -165,7 +165,54 @@ Module modSetup
         UnitsConversionTable.Add(sSI, dFactor)
     End Sub
 
+    ''' <summary>
+    ''' Shows the units in use on the unit labels of the calculation forms' default instances; the
+    ''' designer texts are the SI ones. Labels of dimensionless or percent fields are left alone, and
+    ''' so is the burner diameter's "cm", which no variable carries.
+    ''' </summary>
     Public Sub ChangeLabelsUnits()
+
+        With frmDimensionamento
+            .lblMassFlowRateUnits.Text = sGetUnits(FlaresVariables.MassFlowRate.ToString)
+            .lblFlowingTemperatureUnits.Text = sGetUnits(FlaresVariables.Temperature.ToString)
+            .lblPressureTipUnits.Text = sGetUnits(FlaresVariables.Pressure.ToString)
+            .lblHeatCombustionUnits.Text = sGetUnits(FlaresVariables.HeatOfCombustion.ToString)
+            .lblAirTemperatureUnits.Text = sGetUnits(FlaresVariables.Temperature.ToString)
+            .lblWindSpeedUnits.Text = sGetUnits(FlaresVariables.Speed.ToString)
+        End With
+
+        With frmImpattoTermico
+            .lblWindSpeedUnits.Text = sGetUnits(FlaresVariables.Speed.ToString)
+            .lblWindDirectionUnits.Text = sGetUnits(FlaresVariables.Direction.ToString)
+            .lblFlameLengthUnits.Text = sGetUnits(FlaresVariables.Length.ToString)
+            .lblExitSpeedUnits.Text = sGetUnits(FlaresVariables.Speed.ToString)
+            .lblStackHeightUnits.Text = sGetUnits(FlaresVariables.Height.ToString)
+            .lblStackDiameterUnits.Text = sGetUnits(FlaresVariables.Diameter.ToString)
+            .lblHeatReleasedUnits.Text = sGetUnits(FlaresVariables.Power.ToString)
+            .lblInitialDistanceUnits.Text = sGetUnits(FlaresVariables.Distance.ToString)
+            .lblCalculationStepUnits.Text = sGetUnits(FlaresVariables.Distance.ToString)
+            .lblCalculationHeightUnits.Text = sGetUnits(FlaresVariables.Height.ToString)
+            .lblRelativeHumidityUnits.Text = sGetUnits(FlaresVariables.RelativeHumidity.ToString)
+            .lblAirTemperatureUnits.Text = sGetUnits(FlaresVariables.Temperature.ToString)
+            .lblFlowingTemperatureUnits.Text = sGetUnits(FlaresVariables.Temperature.ToString)
+        End With
+
+        With frmImpattoAcustico
+            .lblStackHeightUnits.Text = sGetUnits(FlaresVariables.Height.ToString)
+            .lblFlowRateUnits.Text = sGetUnits(FlaresVariables.MassFlowRate.ToString)
+            .lblFlowingTemperatureUnits.Text = sGetUnits(FlaresVariables.Temperature.ToString)
+            .lblInitialDistanceUnits.Text = sGetUnits(FlaresVariables.Distance.ToString)
+            .lblCalculationStepUnits.Text = sGetUnits(FlaresVariables.Distance.ToString)
+            .lblCalculationHeightUnits.Text = sGetUnits(FlaresVariables.Height.ToString)
+        End With
+
+        With frmFlueGas
+            .lblMassFlowRateUnits.Text = sGetUnits(FlaresVariables.MassFlowRate.ToString)
+            .lblStackTemperatureUnits.Text = sGetUnits(FlaresVariables.Temperature.ToString)
+            .lblStackVelocityUnits.Text = sGetUnits(FlaresVariables.Speed.ToString)
+            .lblAmbientTemperatureUnits.Text = sGetUnits(FlaresVariables.Temperature.ToString)
+        End With
+
     End Sub
 
 End Module

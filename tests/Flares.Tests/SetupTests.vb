@@ -19,4 +19,24 @@ Public Class SetupTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub UnitLabelsFollowTheUnitsAlsoOnAReopenedForm()
+        StartBehindLicence()
+        Options.Units = UnitsEnum.USC
+        ChangeLabelsUnits()
+        Assert.Equal("psia", Flares.My.MyProject.Forms.frmDimensionamento.lblPressureTipUnits.Text)
+        Assert.Equal("Btu/h", Flares.My.MyProject.Forms.frmImpattoTermico.lblHeatReleasedUnits.Text)
+        Assert.Equal("ft/s", Flares.My.MyProject.Forms.frmFlueGas.lblStackVelocityUnits.Text)
+        Flares.My.MyProject.Forms.frmImpattoAcustico.Dispose()
+        Flares.My.MyProject.Forms.frmImpattoAcustico.Show()
+        Assert.Equal("lb/h", Flares.My.MyProject.Forms.frmImpattoAcustico.lblFlowRateUnits.Text)
+        Flares.My.MyProject.Forms.frmImpattoAcustico.Close()
+        Options.Units = UnitsEnum.SI
+        ChangeLabelsUnits()
+        Assert.Equal("kPa", Flares.My.MyProject.Forms.frmDimensionamento.lblPressureTipUnits.Text)
+        Assert.Equal("kW", Flares.My.MyProject.Forms.frmImpattoTermico.lblHeatReleasedUnits.Text)
+        Assert.Equal("kg/h", Flares.My.MyProject.Forms.frmImpattoAcustico.lblFlowRateUnits.Text)
+        Assert.Equal("m/s", Flares.My.MyProject.Forms.frmFlueGas.lblStackVelocityUnits.Text)
+    End Sub
+
 End Class
