@@ -85,4 +85,110 @@ Public Class FlueGasNoiseTests
         Assert.Equal(29.5256 + rFlowTerm, RunNoise(36000, 500, 30, 1.0).Noise30m, 2)
     End Sub
 
+    ''' <summary>
+    ''' Types a stream (names with their volume percent) into frmFlueGas with 10% excess air, 3%
+    ''' reference O2, non-smoking flare, AP-42 VOC factor and the default stack values, then presses
+    ''' Calculate. Returns the default stack temperature shown.
+    ''' </summary>
+    Private Function RunFlueGas(ByVal sMassFlowRate As String, ByVal sNames() As String, ByVal rPercents() As Single) As String
+        For i As Integer = 0 To iStreamSubstances - 1
+            Dim k As Integer = Array.IndexOf(sNames, StreamSubstances(i).sName)
+            StreamSubstances(i).rVolumePercent = If(k < 0, 0, rPercents(k))
+        Next
+        Using oForm As New frmFlueGas
+            oForm.Show()
+            oForm.txtMassFlowRate.Text = sMassFlowRate
+            oForm.txtExcessAir.Text = "10"
+            oForm.txtO2Reference.Text = "3"
+            oForm.cmbSmoke.SelectedIndex = SmokingTypeEnum.NonSmoking
+            oForm.chkVOC_AP42.Checked = True
+            oForm.btnDefault.PerformClick()
+            oForm.btnOk.PerformClick()
+            Return oForm.txtStackTemperature.Text
+        End Using
+    End Function
+
+    Private Sub Near(ByVal rExpected As Double, ByVal rActual As Double, Optional ByVal rTolerance As Double = 0.001)
+        Assert.InRange(rActual / rExpected, 1 - rTolerance, 1 + rTolerance)
+    End Sub
+
+    ''' <summary>
+    ''' 1000 kg/h of 80% methane and 20% propane: per mole 1.4 CO2, 2.4 H2O, 0.26 excess O2 and
+    ''' (5.2 + 0.52) O atoms of air bringing 79/21 times as much nitrogen; 22.3983 Nm3 per kmol;
+    ''' heat release from the molar LHVs; AP-42 13.5 NOx 0.068 and CO 0.37 lb/MMBtu.
+    ''' </summary>
+    <Fact>
+    Public Sub MethanePropaneStreamGivesFlueGasInSI()
+        TestSetup.StartBehindLicence()
+        RunFlueGas("1000", {"Methane", "Propane"}, {80, 20})
+        Assert.Equal(1.4, FlueGasSubstances(1).rMols, 4)
+        Assert.Equal(2.4, FlueGasSubstances(3).rMols, 4)
+        Assert.Equal(0.26, FlueGasSubstances(2).rMols, 4)
+        Dim rN2 As Double = 5.72 * 79 / 21 / 2
+        Near(rN2, FlueGasSubstances(0).rMols)
+        Near(0.8 * 16.04 + 0.2 * 44.1, Stream.rMolarWeight, 0.002)
+        Dim rKmol As Double = 1000 / Stream.rMolarWeight
+        Dim rDry As Double = rKmol * (1.4 + 0.26 + rN2) * 22.3983
+        Near(rKmol * (3.8 + 0.26 + rN2) * 22.3983, FlueGas.rVolumeFlowRate)
+        Near(rDry, FlueGas.rVolumeFlowRateDry)
+        Dim rDryRef As Double = rDry * (21 - 0.26 / (1.66 + rN2) * 100) / (21 - 3)
+        Near(rDryRef, FlueGas.rVolumeFlowRateDryO2Ref)
+        Near(rKmol * (0.8 * 802.3 + 0.2 * 2043.1) / 3.6, Stream.rHeatRelease, 0.01)
+        Dim rLbPerMMBtu As Double = 453.592 / 1055056
+        Near(0.068 * rLbPerMMBtu * Stream.rHeatRelease, FlueGas.rNOX_EmissionRate, 0.01)
+        Near(0.37 * rLbPerMMBtu * Stream.rHeatRelease, FlueGas.rCO_EmissionRate, 0.01)
+        Near(FlueGas.rNOX_EmissionRate * 3600000.0 / rDryRef, FlueGas.rNOX_ConcentrationDryO2Ref)
+        Assert.Contains("OUTPUT VALUES: FLUE GAS", File.ReadAllText(Options.sTemporaryFilesFolder & "FlueGasParameters.txt"))
+    End Sub
+
+    ''' <summary>
+    ''' Default case (1273 K stack, 293 K air, 20 m/s), Q in cal/s. TCEQ: D = sqrt(1e-6 Q (1 -
+    ''' 0.048 sqrt(MW))) at tip height. SCREEN3 (55% radiated): F = 1.66e-5 Q, D = 9.88e-4
+    ''' sqrt(0.45 Q), height raised by 4.56e-3 Q^0.478.
+    ''' </summary>
+    <Fact>
+    Public Sub EffectiveStackParametersFollowTCEQAndSCREEN3()
+        TestSetup.StartBehindLicence()
+        RunFlueGas("1000", {"Methane", "Propane"}, {80, 20})
+        Dim rQ As Double = Stream.rHeatRelease * 1000 / 4.1868
+        With EffectiveStackParameters
+            Near(Math.Sqrt(0.000001 * rQ * (1 - 0.048 * Math.Sqrt(Stream.rMolarWeight))), .TCEQ_Output.rDiameter, 0.02)
+            Assert.Equal(0, .TCEQ_Output.rAdditionalHeight)
+            Near(0.0000166 * rQ, .SCREEN3_Output.rBuoyancyFlux, 0.01)
+            Near(0.000988 * Math.Sqrt(0.45 * rQ), .SCREEN3_Output.rDiameter, 0.01)
+            Near(0.00456 * rQ ^ 0.478, .SCREEN3_Output.rAdditionalHeight)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The same stream typed in lb/h gives the SI results times the USC factors; the default stack
+    ''' temperature shows in °R.
+    ''' </summary>
+    <Fact>
+    Public Sub SameStreamInUSCGivesResultsConverted()
+        TestSetup.StartBehindLicence()
+        RunFlueGas("1000", {"Methane", "Propane"}, {80, 20})
+        Dim oSI As FlueGas_str = FlueGas
+        Dim rHeatSI As Single = Stream.rHeatRelease
+        Options.Units = UnitsEnum.USC
+        Assert.Equal("2291.4", RunFlueGas((1000 * 2.20462).ToString, {"Methane", "Propane"}, {80, 20}))
+        Near(oSI.rMassFlowRate * 2.20462, FlueGas.rMassFlowRate)
+        Near(oSI.rVolumeFlowRateDry * 35.3147, FlueGas.rVolumeFlowRateDry)
+        Near(oSI.rNOX_EmissionRate * 7.93664, FlueGas.rNOX_EmissionRate)
+        Near(oSI.rNOX_ConcentrationDryO2Ref * 0.000437, FlueGas.rNOX_ConcentrationDryO2Ref)
+        Near(rHeatSI * 3412.14, Stream.rHeatRelease)
+    End Sub
+
+    ''' <summary>
+    ''' Air brings only the oxygen the stream lacks: a 50/50 methane/CO2 mole needs 2 O atoms, so
+    ''' 10% excess leaves 0.1 O2 and 2.2 O atoms of air bring their nitrogen.
+    ''' </summary>
+    <Fact>
+    Public Sub OxygenInTheStreamLowersCombustionAir()
+        TestSetup.StartBehindLicence()
+        RunFlueGas("1000", {"Methane", "Carbon_dioxide"}, {50, 50})
+        Assert.Equal(0.1, FlueGasSubstances(2).rMols, 4)
+        Near(2.2 * 79 / 21 / 2, FlueGasSubstances(0).rMols)
+    End Sub
+
 End Class
