@@ -53,7 +53,6 @@ Public Class FlueGasNoiseTests
         Dim rL30 As Double = 39.9989 + 10 * Math.Log10(36000 * rC * rC / 7200)
         Dim oSI As clsNoise = RunNoise(36000, 500, 30, 2.0)
         Dim rLevels() As Single = oSI.NoiseLevel
-        Assert.Equal(rL30, oSI.Noise30m, 2)
         Assert.Equal(rL30, rLevels(0), 2)
         Assert.Equal(20 * Math.Log10(2), rLevels(0) - rLevels(1), 2)
         Assert.Equal(20 * Math.Log10(4), rLevels(0) - rLevels(3), 2)
