@@ -39,4 +39,24 @@ Public Class SetupTests
         Assert.Equal("m/s", Flares.My.MyProject.Forms.frmFlueGas.lblStackVelocityUnits.Text)
     End Sub
 
+    ''' <summary>
+    ''' An exception in a Load handler reaches Application.ThreadException, not the caller of Show.
+    ''' </summary>
+    <Fact>
+    Public Sub CalculationFormsAndOptionsOpenInSIAndUSC()
+        StartBehindLicence()
+        Dim oErrors As New List(Of Exception)
+        Dim oHandler As New System.Threading.ThreadExceptionEventHandler(Sub(s, e) oErrors.Add(e.Exception))
+        AddHandler Application.ThreadException, oHandler
+        For Each u As UnitsEnum In {UnitsEnum.SI, UnitsEnum.USC}
+            Options.Units = u
+            For Each oForm As Form In New Form() {New frmOptions, New frmDimensionamento, New frmImpattoTermico, New frmImpattoAcustico, New frmFlueGas}
+                oForm.Show()
+                oForm.Close()
+            Next
+        Next
+        RemoveHandler Application.ThreadException, oHandler
+        Assert.Empty(oErrors)
+    End Sub
+
 End Class
