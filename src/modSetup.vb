@@ -95,6 +95,7 @@ Module modSetup
 
         'Flare-gas components: name (part of an XML element name), molar weight g/mol, lower
         'heating value kJ/mol, explosive limits vol %, C, H, O, N, S atoms, VOC
+        Erase StreamSubstances
         iStreamSubstances = 0
         AddStreamSubstance("Methane", 16.043, 802.6, 5.0, 15.0, 1, 4, 0, 0, 0, False)
         AddStreamSubstance("Ethane", 30.069, 1428.6, 3.0, 12.4, 2, 6, 0, 0, 0, False)
