@@ -1016,7 +1016,9 @@ Public Class frmFlueGas
             '
             '*** TCEQ_Output methodology
             'Calculates a quantity defined as A-effect 
-            rAeffe = 2.4514999389648438 * EffectiveStackParameters.rStackVelocity * rTempDiff
+            Dim rVelocity As Single = EffectiveStackParameters.rStackVelocity
+            If Options.Units = UnitsEnum.USC Then rVelocity = rVelocity / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString))
+            rAeffe = 2.4514999389648438 * rVelocity * rTempDiff
             'Calculates the convective fraction of the heat released
             rFraction = 0.048 * Math.Sqrt(CDbl(Stream.rMolarWeight))
             'Original percent of convective heat released lost
@@ -1056,7 +1058,7 @@ Public Class frmFlueGas
 
     ''' <summary>
     ''' This converts in place from SI by multiplying by the table factor, so it must run once per
-    ''' calculation. Stream.rMassFlowRate and the stack parameters are left untouched.
+    ''' calculation. Stream.rMassFlowRate and the stack inputs are left untouched.
     ''' </summary>
     Private Sub Transform2USC()
 
@@ -1107,6 +1109,21 @@ Public Class frmFlueGas
         Stream.rNormalDensity = Stream.rNormalDensity * UnitsConversionTable(VariableUnitsTable(FlaresVariables.NormalDensity.ToString))
         'Volume flow rate
         Stream.rVolumeFlowRate = Stream.rVolumeFlowRate * UnitsConversionTable(VariableUnitsTable(FlaresVariables.VolumeFlowRate.ToString))
+
+        '*** Section C ***
+        'Effective stack parameters
+        With EffectiveStackParameters.TCEQ_Output
+            .rSensibleHeat = .rSensibleHeat * UnitsConversionTable(VariableUnitsTable(FlaresVariables.SensibleHeat.ToString))
+            .rBuoyancyFlux = .rBuoyancyFlux * UnitsConversionTable(VariableUnitsTable(FlaresVariables.BuoyancyFlux.ToString))
+            .rDiameter = .rDiameter * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Diameter.ToString))
+            .rAdditionalHeight = .rAdditionalHeight * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString))
+        End With
+        With EffectiveStackParameters.SCREEN3_Output
+            .rSensibleHeat = .rSensibleHeat * UnitsConversionTable(VariableUnitsTable(FlaresVariables.SensibleHeat.ToString))
+            .rBuoyancyFlux = .rBuoyancyFlux * UnitsConversionTable(VariableUnitsTable(FlaresVariables.BuoyancyFlux.ToString))
+            .rDiameter = .rDiameter * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Diameter.ToString))
+            .rAdditionalHeight = .rAdditionalHeight * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString))
+        End With
 
     End Sub
 

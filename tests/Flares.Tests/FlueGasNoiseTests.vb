@@ -160,8 +160,8 @@ Public Class FlueGasNoiseTests
     End Sub
 
     ''' <summary>
-    ''' The same stream typed in lb/h gives the SI results times the USC factors; the default stack
-    ''' temperature shows in °R.
+    ''' The same stream typed in lb/h gives the SI results, effective stack included, times the USC
+    ''' factors; the default stack temperature shows in °R.
     ''' </summary>
     <Fact>
     Public Sub SameStreamInUSCGivesResultsConverted()
@@ -169,6 +169,7 @@ Public Class FlueGasNoiseTests
         RunFlueGas("1000", {"Methane", "Propane"}, {80, 20})
         Dim oSI As FlueGas_str = FlueGas
         Dim rHeatSI As Single = Stream.rHeatRelease
+        Dim oStackSI As EffectiveStackParameters_str = EffectiveStackParameters
         Options.Units = UnitsEnum.USC
         Assert.Equal("2291.4", RunFlueGas((1000 * 2.20462).ToString, {"Methane", "Propane"}, {80, 20}))
         Near(oSI.rMassFlowRate * 2.20462, FlueGas.rMassFlowRate)
@@ -176,6 +177,8 @@ Public Class FlueGasNoiseTests
         Near(oSI.rNOX_EmissionRate * 7.93664, FlueGas.rNOX_EmissionRate)
         Near(oSI.rNOX_ConcentrationDryO2Ref * 0.000437, FlueGas.rNOX_ConcentrationDryO2Ref)
         Near(rHeatSI * 3412.14, Stream.rHeatRelease)
+        Near(oStackSI.SCREEN3_Output.rDiameter * 3.28084, EffectiveStackParameters.SCREEN3_Output.rDiameter)
+        Near(oStackSI.TCEQ_Output.rBuoyancyFlux * 115.862, EffectiveStackParameters.TCEQ_Output.rBuoyancyFlux)
     End Sub
 
     ''' <summary>
