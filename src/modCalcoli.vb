@@ -268,8 +268,8 @@ Partial Module modCalcoli
     ''' <summary>
     ''' Brzustowski and Sommer: the lean limit lies S/Dc = 2.04 * rCL^-1.03 from the tip along the
     ''' jet axis y/Dc = 2.05 * (x/Dc)^0.28, and the flame centre is the point of that axis halfway
-    ''' there, at S/2 from the tip. Returns its downwind distance, found by bisection, in the unit
-    ''' of rDc. For example, rCL 0.216 and rDc 10.1 give about 39.6.
+    ''' there, a straight S/2 from the tip. Returns its downwind distance, found by bisection, in
+    ''' the unit of rDc. For example, rCL 0.216 and rDc 10.1 give about 39.6.
     ''' </summary>
     Function rXTiltingBrzustowskiSommer(ByVal rCL As Single, ByVal rDc As Single) As Single
         Dim dHalf As Double = 1.02 * rCL ^ -1.03

@@ -12,7 +12,6 @@ Public Class SizingTests
 
     Private Shared Sub SetUp(ByVal eUnits As UnitsEnum, ByVal eMethod As MethodEnum, ByVal rRadiation As Single, ByVal rDistance As Single)
         TestSetup.StartBehindLicence()
-        Sizing.rTransmissivity = 1
         With Options
             .Units = eUnits : .CalculationMethod = eMethod : .rAirMolecularMass = 29 : .bSolarRadiation = False
             .bDesignCriteriaHorizontal = True : .bDesignCriteriaVertical = False
