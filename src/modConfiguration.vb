@@ -1155,7 +1155,7 @@ Module modConfiguration
 
         ' DocumentElement(name) gives the first child of the root with that name, or Nothing. With
         ' Nothing, every read in this section returns its default.
-        Options.Units = GetChildValue(xmlSection, "Units", "str", "SI")
+        Options.Units = GetChildValue(xmlSection, "Units", "int", UnitsEnum.SI)
         Options.bDesignCriteriaHorizontal = GetChildValue(xmlSection, "DesignCriteriaHorizontal", "boo", True)
         Options.bDesignCriteriaVertical = GetChildValue(xmlSection, "DesignCriteriaVertical", "boo", False)
         Options.rAirMolecularMass = GetChildValue(xmlSection, "AirMolecularMass", "dbl", 29)
@@ -1231,6 +1231,7 @@ Module modConfiguration
             .bFractionFromGasAndDiameter = GetChildValue(xmlSection, "FractionFromGasAndDiameter", "boo", False)
             .rBurnerDiameter = GetChildValue(xmlSection, "BurnerDiameter", "dbl", 0)
             .rCompressibilityFactor = GetChildValue(xmlSection, "CompressibilityFactor", "dbl", 1)
+            .rDiameter = GetChildValue(xmlSection, "Diameter", "dbl", 0)
             .rExplosiveLimit = GetChildValue(xmlSection, "ExplosiveLimit", "dbl", 0.02)
             .rFlowRate = GetChildValue(xmlSection, "FlowRate", "dbl", 0)
             .rFractionRadiated = GetChildValue(xmlSection, "FractionRadiated", "dbl", 0.3)
@@ -1356,9 +1357,6 @@ Module modConfiguration
             .pCentre.X = GetChildValue(xmlSection, "KMLExportRadiationX", "dbl", -200)
             .pCentre.Y = GetChildValue(xmlSection, "KMLExportRadiationY", "dbl", -200)
             .sLegendTitle = GetChildValue(xmlSection, "KMLExportRadiationLegendTitle", "str", String.Empty)
-            .cColor.R = GetChildValue(xmlSection, "KMLExportRadiationColor.R", "byt", 0)
-            .cColor.G = GetChildValue(xmlSection, "KMLExportRadiationColor.G", "byt", 0)
-            .cColor.B = GetChildValue(xmlSection, "KMLExportRadiationColor.B", "byt", 0)
         End With
 
         'KML export noise
@@ -1371,9 +1369,6 @@ Module modConfiguration
             .pCentre.X = GetChildValue(xmlSection, "KMLExportNoiseX", "dbl", -200)
             .pCentre.Y = GetChildValue(xmlSection, "KMLExportNoiseY", "dbl", -200)
             .sLegendTitle = GetChildValue(xmlSection, "KMLExportnoiseLegendTitle", "str", String.Empty)
-            .cColor.R = GetChildValue(xmlSection, "KMLExportNoiseColor.R", "byt", 0)
-            .cColor.G = GetChildValue(xmlSection, "KMLExportNoiseColor.G", "byt", 0)
-            .cColor.B = GetChildValue(xmlSection, "KMLExportNoiseColor.B", "byt", 0)
         End With
 
         'KML export stack
