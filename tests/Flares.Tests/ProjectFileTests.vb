@@ -25,13 +25,14 @@ Public Class ProjectFileTests
         RadiationLevels(1).Value = 6.3 : RadiationLevels(1).Label.cColor.B = 90 : RadiationLevels(1).Label.rDirection = 45
         KMLExportRadiation.sFile = "rad.kml" : KMLExportRadiation.pCentre = New System.Drawing.PointF(12.5F, 45.25F)
         KMLExportRadiation.iUTMZone = 33 : KMLExportRadiation.sLegendTitle = "Radiation"
+        BaseMap.StackMarker.iSize = 5 : BaseMap.StackMarker.cColor.R = 250
         For i As Integer = 0 To iStreamSubstances - 1
             StreamSubstances(i).rVolumePercent = i + 0.5F
         Next
         SaveProject()
 
         Options = New Options_str : Sizing = New Sizing_str : ThermalImpact = New ThermalImpact_str
-        AcousticImpact = New AcousticImpact_str : KMLExportRadiation = New KMLExport_str
+        AcousticImpact = New AcousticImpact_str : KMLExportRadiation = New KMLExport_str : BaseMap = New BaseMap_str
         iRadiationLevels = 0 : RadiationLevels = Nothing
         For i As Integer = 0 To iStreamSubstances - 1
             StreamSubstances(i).rVolumePercent = 0
@@ -50,6 +51,7 @@ Public Class ProjectFileTests
         Assert.Equal(6.3, RadiationLevels(1).Value) : Assert.Equal(90, RadiationLevels(1).Label.cColor.B) : Assert.Equal(45.0F, RadiationLevels(1).Label.rDirection)
         Assert.Equal("rad.kml", KMLExportRadiation.sFile) : Assert.Equal(New System.Drawing.PointF(12.5F, 45.25F), KMLExportRadiation.pCentre)
         Assert.Equal(33, KMLExportRadiation.iUTMZone) : Assert.Equal("Radiation", KMLExportRadiation.sLegendTitle)
+        Assert.Equal(5, BaseMap.StackMarker.iSize) : Assert.Equal(250, BaseMap.StackMarker.cColor.R)
         Assert.True(iStreamSubstances > 1)
         For i As Integer = 0 To iStreamSubstances - 1
             Assert.Equal(i + 0.5F, StreamSubstances(i).rVolumePercent)
