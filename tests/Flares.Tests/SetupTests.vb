@@ -19,4 +19,44 @@ Public Class SetupTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub UnitLabelsFollowTheUnitsAlsoOnAReopenedForm()
+        StartBehindLicence()
+        Options.Units = UnitsEnum.USC
+        ChangeLabelsUnits()
+        Assert.Equal("psia", Flares.My.MyProject.Forms.frmDimensionamento.lblPressureTipUnits.Text)
+        Assert.Equal("Btu/h", Flares.My.MyProject.Forms.frmImpattoTermico.lblHeatReleasedUnits.Text)
+        Assert.Equal("ft/s", Flares.My.MyProject.Forms.frmFlueGas.lblStackVelocityUnits.Text)
+        Flares.My.MyProject.Forms.frmImpattoAcustico.Dispose()
+        Flares.My.MyProject.Forms.frmImpattoAcustico.Show()
+        Assert.Equal("lb/h", Flares.My.MyProject.Forms.frmImpattoAcustico.lblFlowRateUnits.Text)
+        Flares.My.MyProject.Forms.frmImpattoAcustico.Close()
+        Options.Units = UnitsEnum.SI
+        ChangeLabelsUnits()
+        Assert.Equal("kPa", Flares.My.MyProject.Forms.frmDimensionamento.lblPressureTipUnits.Text)
+        Assert.Equal("kW", Flares.My.MyProject.Forms.frmImpattoTermico.lblHeatReleasedUnits.Text)
+        Assert.Equal("kg/h", Flares.My.MyProject.Forms.frmImpattoAcustico.lblFlowRateUnits.Text)
+        Assert.Equal("m/s", Flares.My.MyProject.Forms.frmFlueGas.lblStackVelocityUnits.Text)
+    End Sub
+
+    ''' <summary>
+    ''' An exception in a Load handler reaches Application.ThreadException, not the caller of Show.
+    ''' </summary>
+    <Fact>
+    Public Sub CalculationFormsAndOptionsOpenInSIAndUSC()
+        StartBehindLicence()
+        Dim oErrors As New List(Of Exception)
+        Dim oHandler As New System.Threading.ThreadExceptionEventHandler(Sub(s, e) oErrors.Add(e.Exception))
+        AddHandler Application.ThreadException, oHandler
+        For Each u As UnitsEnum In {UnitsEnum.SI, UnitsEnum.USC}
+            Options.Units = u
+            For Each oForm As Form In New Form() {New frmOptions, New frmDimensionamento, New frmImpattoTermico, New frmImpattoAcustico, New frmFlueGas}
+                oForm.Show()
+                oForm.Close()
+            Next
+        Next
+        RemoveHandler Application.ThreadException, oHandler
+        Assert.Empty(oErrors)
+    End Sub
+
 End Class
