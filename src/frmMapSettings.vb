@@ -1219,12 +1219,14 @@ Public Class frmMapSettings
             sAnnex = System.IO.Path.GetFileNameWithoutExtension(KMLExport.sFile) & ".bmp"
             sLegendFile = System.IO.Path.GetDirectoryName(KMLExport.sFile) & "\" & sAnnex
 
-            ' Sized from iLevelsIn, the row count in the list, while colours and captions are read
-            ' from the assigned level arrays.
-            ReDim fColours(iLevelsIn - 1)
-            ReDim lColours(iLevelsIn - 1)
-            ReDim lLabelColours(iLevelsIn - 1)
-            For i = 0 To iLevelsIn - 1
+            ' Only the levels AssignLevels kept are in the legend: list rows at or above the maximum
+            ' are not in the level arrays.
+            lPrintLevelsNumber = CShort(iRadiationLevels)
+            If bShowNoiseLevelMap Then lPrintLevelsNumber = CShort(iNoiseLevels)
+            ReDim fColours(lPrintLevelsNumber - 1)
+            ReDim lColours(lPrintLevelsNumber - 1)
+            ReDim lLabelColours(lPrintLevelsNumber - 1)
+            For i = 0 To lPrintLevelsNumber - 1
                 fColours(i) = Color.White
                 lLabelColours(i) = Color.Black
                 If bShowThermalRadiationMap Then
@@ -1250,7 +1252,7 @@ Public Class frmMapSettings
             clsLeg.rY = 0
 
             ' Assign
-            clsLeg.iLevelsNumber = CShort(iLevelsIn)
+            clsLeg.iLevelsNumber = lPrintLevelsNumber
             clsLeg.bFntBold = bFntBold
             clsLeg.bFntItalic = bFntItalic
             clsLeg.bFntUnderline = bFntUnderline
@@ -1279,10 +1281,10 @@ Public Class frmMapSettings
 
             clsLeg.bLines = True
 
-            ReDim sLevelCaptions(iLevelsIn - 1)
+            ReDim sLevelCaptions(lPrintLevelsNumber - 1)
             clsLeg.bFill = False
             clsLeg.bOutline = True
-            For i = 0 To iLevelsIn - 1
+            For i = 0 To lPrintLevelsNumber - 1
 
                 If bShowThermalRadiationMap Then
                     sLevelCaptions(i) = RadiationLevels(i).Value.ToString

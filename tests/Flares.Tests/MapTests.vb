@@ -118,8 +118,9 @@ Public Class MapTests
             .rStackHeight = 40
             .rCalculationHeight = 0
         End With
-        NoiseLevels = {New Level_str With {.Value = 70}, New Level_str With {.Value = 80}}
-        iNoiseLevels = 2
+        ' The last level is not below the maximum (100 dB): it is left out of the circles and the legend.
+        NoiseLevels = {New Level_str With {.Value = 70}, New Level_str With {.Value = 80}, New Level_str With {.Value = 100}}
+        iNoiseLevels = 3
         KMLExportNoise = New KMLExport_str With {.sFile = sFile, .pCentre = New Drawing.PointF(500000, 4500000), .iUTMZone = 32}
 
         Using frm As New frmMapSettings
@@ -127,7 +128,7 @@ Public Class MapTests
             CallPrivate(frm, "AssignLevels")
             CallPrivate(frm, "FindDistancesNoise", True, False)
             Dim bCreated As Boolean
-            frm.WriteKML(bCreated)
+            Assert.Empty(MessagesClosed(Sub() frm.WriteKML(bCreated)))
             Assert.True(bCreated)
         End Using
 
