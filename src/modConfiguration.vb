@@ -1357,6 +1357,9 @@ Module modConfiguration
             .pCentre.X = GetChildValue(xmlSection, "KMLExportRadiationX", "dbl", -200)
             .pCentre.Y = GetChildValue(xmlSection, "KMLExportRadiationY", "dbl", -200)
             .sLegendTitle = GetChildValue(xmlSection, "KMLExportRadiationLegendTitle", "str", String.Empty)
+            .cColor.R = GetChildValue(xmlSection, "KMLExportRadiationColor.R", "byt", 0)
+            .cColor.G = GetChildValue(xmlSection, "KMLExportRadiationColor.G", "byt", 0)
+            .cColor.B = GetChildValue(xmlSection, "KMLExportRadiationColor.B", "byt", 0)
         End With
 
         'KML export noise
@@ -1369,6 +1372,9 @@ Module modConfiguration
             .pCentre.X = GetChildValue(xmlSection, "KMLExportNoiseX", "dbl", -200)
             .pCentre.Y = GetChildValue(xmlSection, "KMLExportNoiseY", "dbl", -200)
             .sLegendTitle = GetChildValue(xmlSection, "KMLExportnoiseLegendTitle", "str", String.Empty)
+            .cColor.R = GetChildValue(xmlSection, "KMLExportNoiseColor.R", "byt", 0)
+            .cColor.G = GetChildValue(xmlSection, "KMLExportNoiseColor.G", "byt", 0)
+            .cColor.B = GetChildValue(xmlSection, "KMLExportNoiseColor.B", "byt", 0)
         End With
 
         'KML export stack
