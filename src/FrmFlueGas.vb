@@ -1112,19 +1112,21 @@ Public Class frmFlueGas
 
         '*** Section C ***
         'Effective stack parameters
-        With EffectiveStackParameters.TCEQ_Output
-            .rSensibleHeat = .rSensibleHeat * UnitsConversionTable(VariableUnitsTable(FlaresVariables.SensibleHeat.ToString))
-            .rBuoyancyFlux = .rBuoyancyFlux * UnitsConversionTable(VariableUnitsTable(FlaresVariables.BuoyancyFlux.ToString))
-            .rDiameter = .rDiameter * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Diameter.ToString))
-            .rAdditionalHeight = .rAdditionalHeight * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString))
-        End With
-        With EffectiveStackParameters.SCREEN3_Output
-            .rSensibleHeat = .rSensibleHeat * UnitsConversionTable(VariableUnitsTable(FlaresVariables.SensibleHeat.ToString))
-            .rBuoyancyFlux = .rBuoyancyFlux * UnitsConversionTable(VariableUnitsTable(FlaresVariables.BuoyancyFlux.ToString))
-            .rDiameter = .rDiameter * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Diameter.ToString))
-            .rAdditionalHeight = .rAdditionalHeight * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString))
-        End With
+        Call StackOutput2USC(EffectiveStackParameters.TCEQ_Output)
+        Call StackOutput2USC(EffectiveStackParameters.SCREEN3_Output)
 
+    End Sub
+
+    ''' <summary>
+    ''' Converts one method's effective stack results in place from SI, as Transform2USC does.
+    ''' </summary>
+    Private Sub StackOutput2USC(ByRef Output As EffectiveStackParametersOutput_str)
+        With Output
+            .rSensibleHeat = .rSensibleHeat * UnitsConversionTable(VariableUnitsTable(FlaresVariables.SensibleHeat.ToString))
+            .rBuoyancyFlux = .rBuoyancyFlux * UnitsConversionTable(VariableUnitsTable(FlaresVariables.BuoyancyFlux.ToString))
+            .rDiameter = .rDiameter * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Diameter.ToString))
+            .rAdditionalHeight = .rAdditionalHeight * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString))
+        End With
     End Sub
 
     ''' <summary>
