@@ -49,6 +49,7 @@ Public Class frmFlueGas
         'listview
         Call InitialiseListView()
         Dim i As Integer
+        cmbSubstance.Items.Clear()
         For i = 0 To iStreamSubstances - 1
             cmbSubstance.Items.Add(StreamSubstances(i).sName)
         Next i
@@ -63,6 +64,7 @@ Public Class frmFlueGas
         Call InitialiseListViewAir()
         Dim rMolarWeight As Single = 0.0
         Dim j As Integer
+        cmbSubstanceAir.Items.Clear()
         For j = 0 To iAirSubstances - 1
             cmbSubstanceAir.Items.Add(AirSubstances(j).sName)
             ' Air molar weight is the volume-weighted sum: 79% at 28 and 21% at 32 give 22.12 +
@@ -143,6 +145,7 @@ Public Class frmFlueGas
             .Anchor = System.Windows.Forms.AnchorStyles.None
 
             ' Create columns for the items and subitems.
+            .Columns.Clear()
             .Columns.Add("Substance")
             .Columns.Add("Amount (%vol)")
 
@@ -249,6 +252,7 @@ Public Class frmFlueGas
             .Anchor = System.Windows.Forms.AnchorStyles.None
 
             ' Create columns for the items and subitems.
+            .Columns.Clear()
             .Columns.Add("Substance")
             .Columns.Add("Amount (%vol)")
 

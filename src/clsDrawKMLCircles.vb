@@ -204,11 +204,13 @@ Friend Class clsDrawKMLCircles
             m_CentreUTM.X = lTmp
             m_CentreLL.X = xWGS84
             m_CentreLL.Y = yWGS84
+            ' WriteCircle converts every vertex back with the centre's hemisphere.
+            m_SouthernHemisphere = (yWGS84 < 0)
         Else
             mTmp = m_CentreLL.X
             lTmp = m_CentreLL.Y
-            ' m_SouthernHemisphere must match the centre even when the centre is given as lon/lat,
-            ' because WriteCircle uses it for every vertex.
+            ' Given in UTM, the centre's hemisphere is m_SouthernHemisphere, which WriteCircle
+            ' uses for every vertex.
             UTMtoGeog(xWGS84, yWGS84, m_UTMZone, m_SouthernHemisphere, mTmp, lTmp)
             m_CentreLL.Y = lTmp
             m_CentreLL.X = mTmp

@@ -181,6 +181,8 @@ Friend Class clsDrawStackKML
          GeogToUTM(y, x, m_CentreUTM.X, m_CentreUTM.Y, m_UTMZone)
          m_CentreLL.X = x
          m_CentreLL.Y = y
+         ' WriteStack converts the ring back with the centre's hemisphere.
+         m_SouthernHemisphere = (y < 0)
       Else
          ' data in UTM
          UTMtoGeog(x, y, m_UTMZone, m_SouthernHemisphere, m_CentreLL.X, m_CentreLL.Y)

@@ -158,7 +158,6 @@ Friend Class frmDimensionamento
 		FillTextField(txtCompressibilita, Sizing.rCompressibilityFactor)
 		FillTextField(txtCaloreCombustione, Sizing.rHeatCombustion)
 		FillTextField(txtExplosiveLimit, Sizing.rExplosiveLimit)
-		FillTextField(txtFractionRadiated, Sizing.rFractionRadiated)
 
         If Options.CalculationMethod = MethodEnum.Simple Then
             EnableTextField(txtExplosiveLimit, False)
@@ -169,10 +168,13 @@ Friend Class frmDimensionamento
         End If
 
 		' If the saved gas is in the list, this selects it and fills the diameters through
-		' FillDiameters. That replaces the fraction loaded above with the first table value for
-		' that gas.
+		' FillDiameters, which writes the table's fraction. The saved diameter, tick and fraction
+		' then restore what was calculated.
 		cmbGas.Text = Sizing.sFlaredGas
+		cmbBurnerDiameter.Text = Sizing.rBurnerDiameter.ToString("f3")
+		chkFractionRadiated.Checked = Sizing.bFractionFromGasAndDiameter
 		cmbGas.Enabled = Sizing.bFractionFromGasAndDiameter
+		FillTextField(txtFractionRadiated, Sizing.rFractionRadiated)
 
 	End Sub
 
@@ -471,11 +473,12 @@ Friend Class frmDimensionamento
             Environment.Exit(1)
             Exit Sub
         End If
-        ' On success this form is hidden and the results open modally. On failure it simply
-        ' closes.
+        ' On success this form is hidden and the results open modally; it closes once they are
+        ' closed. On failure it simply closes.
         If Sizing.bCalculated Then
             Me.Hide()
             frmDimTorcia.ShowDialog()
+            Me.Close()
         Else
             Me.Close()
         End If

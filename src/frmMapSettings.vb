@@ -760,8 +760,11 @@ Public Class frmMapSettings
                     ' The level falls by 20 dB for each tenfold increase in distance from the 30 m
                     ' reference. A reference of 100 against a level of 80 gives an exponent of 1,
                     ' so the range is 300. With rH = 40 the radius is sqrt(90000 - 1600), about
-                    ' 297.
+                    ' 297. The range is in metres, and in feet like rH under USC.
                     rRange = CSng(30 * 10 ^ exp)
+                    If Options.Units = UnitsEnum.USC Then
+                        rRange = CSng(rRange * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
+                    End If
                     rValue = rRange * rRange - rH * rH
 
                     If rValue > 0 Then

@@ -261,10 +261,11 @@ Friend Class frmMenu
         End If
 
         ' The paths must be fixed before ShowImageMap opens BaseMap.sFile. Only then are units
-        ' relabelled and the map shown.
+        ' relabelled, the map shown and the menu refreshed, also where there is no map.
         FixSamplePaths()
         modSetup.ChangeLabelsUnits()
         ShowImageMap()
+        ManageMenuItems()
 
     End Sub
 
@@ -777,6 +778,9 @@ Friend Class frmMenu
 
             Dim rThermalRadiation As Single
             rThermalRadiation = oRadiation.GetThermalRadiationAtPoint(rUnitsX, rUnitsY)
+            If Options.Units = UnitsEnum.USC Then
+                rThermalRadiation = CSng(rThermalRadiation * UnitsConversionTable(VariableUnitsTable(FlaresVariables.ThermalRadiation.ToString)))
+            End If
             Dim sLabel As String
             sLabel = "Horizontal distance: " & rDistanceUnits.ToString("f1") & " " & BaseMap.Units.ToString & " - " & _
                      sPrepareLabel("Thermal radiation: ", FlaresVariables.ThermalRadiation.ToString, rThermalRadiation, "f3")

@@ -154,7 +154,7 @@ Public Class frmOptions
         End If
 
         ' The value must be strictly positive, so zero is rejected.
-        If Not IsNumeric(txtMaximumRadiation.Text) Or CSng(txtMaximumRadiation.Text) <= 0 Then
+        If Not IsNumeric(txtMaximumRadiation.Text) OrElse CSng(txtMaximumRadiation.Text) <= 0 Then
             sMessage = "Insert a positive numeric value"
             oTextField = txtMaximumRadiation
             txtIssueError(oTextField, sMessage)
@@ -165,7 +165,7 @@ Public Class frmOptions
         ' The distance field is disabled under the flame-centre criterion, so its content is
         ' ignored there.
         If Not optUnderFlameCentre.Checked Then
-            If Not IsNumeric(txtDistance.Text) Or CSng(txtDistance.Text) <= 0 Then
+            If Not IsNumeric(txtDistance.Text) OrElse CSng(txtDistance.Text) <= 0 Then
                 sMessage = "Insert a positive numeric value"
                 oTextField = txtDistance
                 txtIssueError(oTextField, sMessage)
@@ -174,7 +174,7 @@ Public Class frmOptions
             End If
         End If
 
-        If Not IsNumeric(txtAirMolecularMass.Text) Or CSng(txtAirMolecularMass.Text) <= 0 Then
+        If Not IsNumeric(txtAirMolecularMass.Text) OrElse CSng(txtAirMolecularMass.Text) <= 0 Then
             sMessage = "Insert a numeric value. The suggested value is 29."
             oTextField = txtAirMolecularMass
             txtIssueError(oTextField, sMessage)
@@ -184,7 +184,7 @@ Public Class frmOptions
 
         If chkSolarRadiation.Checked Then
             If bTextFieldIsEmpty(txtMaximumSolarRadiation, sMessage) Then Exit Function
-            If Not IsNumeric(txtMaximumSolarRadiation.Text) Or CSng(txtMaximumSolarRadiation.Text) <= 0 Then
+            If Not IsNumeric(txtMaximumSolarRadiation.Text) OrElse CSng(txtMaximumSolarRadiation.Text) <= 0 Then
                 sMessage = "Insert a positive numeric value"
                 oTextField = txtMaximumSolarRadiation
                 txtIssueError(oTextField, sMessage)

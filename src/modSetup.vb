@@ -81,6 +81,7 @@ Module modSetup
         ProgramInfo.sDebugFile = Options.sTemporaryFilesFolder & "Flares.dbg"
 
         Sizing.rTransmissivity = 1
+        Sizing.sFlaredGas = "Select"
 
         'Map defaults the loader also uses: a stack marker size in the 1 to 10 list, and unset
         'KML centres (at or below -181, -91)

@@ -101,12 +101,16 @@ Module modUtilities
     End Sub
 
     ''' <summary>
-    ''' Opens with the shell's default handler for the file type. A missing file shows a message
-    ''' instead of throwing.
+    ''' Opens with the shell's default handler for the file type. A missing file, or one that no
+    ''' handler opens, shows a message instead of throwing.
     ''' </summary>
     Public Sub OpenFile(ByVal sFileToOpen As String)
         If File.Exists(sFileToOpen) Then
-            Start(sFileToOpen)
+            Try
+                Start(sFileToOpen)
+            Catch exc As Exception
+                MessageBox.Show("Unable to open file" & Chr(13) & Chr(10) & sFileToOpen & Chr(13) & Chr(10) & exc.Message, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End Try
         Else
             MessageBox.Show("Unable to open file" & Chr(13) & Chr(10) & sFileToOpen, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If

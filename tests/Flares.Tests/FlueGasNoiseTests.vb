@@ -6,9 +6,10 @@ Public Class FlueGasNoiseTests
 
     ''' <summary>
     ''' Types the inputs into frmImpattoAcustico and presses Calculate: distances 1 to 4 times
-    ''' rLength on the receiver plane of the stack top. The results are in AcousticImpact.
+    ''' rLength on the receiver plane of the stack top. The results are in AcousticImpact; returns
+    ''' the messages shown.
     ''' </summary>
-    Private Sub RunNoise(ByVal rFlow As Single, ByVal rTemperature As Single, ByVal rLength As Single, ByVal rPressureRatio As Single)
+    Private Function RunNoise(ByVal rFlow As Single, ByVal rTemperature As Single, ByVal rLength As Single, ByVal rPressureRatio As Single) As List(Of String)
         Using oForm As New frmImpattoAcustico
             oForm.Show()
             oForm.txtFlussoMassa.Text = rFlow.ToString
@@ -21,13 +22,9 @@ Public Class FlueGasNoiseTests
             oForm.txtNPassi.Text = "3"
             oForm.txtAltezzaCamino.Text = "0"
             oForm.txtCalculationHeight.Text = "0"
-            Try
-                GetType(frmImpattoAcustico).GetMethod("btnCalculate_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oForm, {Nothing, EventArgs.Empty})
-            Catch ex As Reflection.TargetInvocationException When TypeOf ex.InnerException Is ComponentModel.Win32Exception
-                ' OpenFile, the handler's last step, finds no viewer for Noise.txt on this machine
-            End Try
+            Return DialogsClosed(Sub() oForm.btnCalculate.PerformClick())
         End Using
-    End Sub
+    End Function
 
     ''' <summary>
     ''' API 521: 36000 kg/h at 500 K, ratio 2.0 (table 39.999 dB) adds 10 log10(W c^2 / 7200); the
@@ -38,7 +35,7 @@ Public Class FlueGasNoiseTests
         TestSetup.StartBehindLicence()
         Dim rC As Double = 91.2 * Math.Sqrt(1.4 * 500 / 29)
         Dim rL30 As Double = 39.9989 + 10 * Math.Log10(36000 * rC * rC / 7200)
-        RunNoise(36000, 500, 30, 2.0)
+        Dim sMessages As List(Of String) = RunNoise(36000, 500, 30, 2.0)
         Dim rLevels() As Single = AcousticImpact.rNoise
         Assert.Equal(rL30, rLevels(0), 2)
         Assert.Equal(20 * Math.Log10(2), rLevels(0) - rLevels(1), 2)
@@ -46,6 +43,8 @@ Public Class FlueGasNoiseTests
 
         Dim sFile As String = Options.sTemporaryFilesFolder & "Noise.txt"
         Assert.Contains("Noise at 30 m: " & rL30.ToString("f1") & " dB", File.ReadAllText(sFile))
+        ' Calculate opens the report; where no viewer opens it, OpenFile says so.
+        Assert.All(sMessages, Sub(m) Assert.StartsWith("Unable to open file" & vbCrLf & sFile & vbCrLf, m))
 
         Options.Units = UnitsEnum.USC
         RunNoise(36000 * 2.20462, 500 * 1.8, 30 * 3.28084, 2.0)
@@ -71,17 +70,24 @@ Public Class FlueGasNoiseTests
     End Sub
 
     ''' <summary>
-    ''' Types a stream (names with their volume percent) into frmFlueGas with 10% excess air, 3%
+    ''' Opens frmFlueGas (after iEarlierOpenings openings with ShowDialog, as frmMenu opens it,
+    ''' closed at once), adds each substance with its volume percent, types 10% excess air, 3%
     ''' reference O2, non-smoking flare, AP-42 VOC factor and the default stack values, then presses
     ''' Calculate. Returns the default stack temperature shown.
     ''' </summary>
-    Private Function RunFlueGas(ByVal sMassFlowRate As String, ByVal sNames() As String, ByVal rPercents() As Single) As String
-        For i As Integer = 0 To iStreamSubstances - 1
-            Dim k As Integer = Array.IndexOf(sNames, StreamSubstances(i).sName)
-            StreamSubstances(i).rVolumePercent = If(k < 0, 0, rPercents(k))
-        Next
+    Private Function RunFlueGas(ByVal sMassFlowRate As String, ByVal sNames() As String, ByVal rPercents() As Single, Optional ByVal iEarlierOpenings As Integer = 0) As String
         Using oForm As New frmFlueGas
+            For i As Integer = 1 To iEarlierOpenings
+                DialogsClosed(Sub() oForm.ShowDialog())
+            Next
             oForm.Show()
+            Assert.Equal(2, oForm.lstViewStream.Columns.Count)
+            Assert.Equal(iStreamSubstances, oForm.cmbSubstance.Items.Count)
+            For k As Integer = 0 To sNames.Length - 1
+                oForm.cmbSubstance.Text = sNames(k)
+                oForm.txtAmount.Text = rPercents(k).ToString
+                Assert.Empty(DialogsClosed(Sub() oForm.btnAdd.PerformClick()))
+            Next
             oForm.txtMassFlowRate.Text = sMassFlowRate
             oForm.txtExcessAir.Text = "10"
             oForm.txtO2Reference.Text = "3"
@@ -165,6 +171,17 @@ Public Class FlueGasNoiseTests
         Near(rHeatSI * 3412.14, Stream.rHeatRelease)
         Near(oStackSI.SCREEN3_Output.rDiameter * 3.28084, EffectiveStackParameters.SCREEN3_Output.rDiameter)
         Near(oStackSI.TCEQ_Output.rBuoyancyFlux * 115.862, EffectiveStackParameters.TCEQ_Output.rBuoyancyFlux)
+    End Sub
+
+    ''' <summary>
+    ''' frmFlueGas's Load runs again at each ShowDialog: opened a third time, it lists each column
+    ''' and substance once, and the stream can be added and calculated.
+    ''' </summary>
+    <Fact>
+    Public Sub FlueGasFormOpenedAgainAddsAndCalculates()
+        TestSetup.StartBehindLicence()
+        RunFlueGas("1000", {"Methane"}, {100}, 2)
+        Assert.Equal(1.0, FlueGasSubstances(1).rMols, 4)
     End Sub
 
     ''' <summary>

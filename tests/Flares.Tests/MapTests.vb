@@ -20,25 +20,6 @@ Public Class MapTests
         Return sDir
     End Function
 
-    ''' <summary>
-    ''' Runs the action, closing each message box it opens (under Mono a form of the application),
-    ''' and returns their texts.
-    ''' </summary>
-    Private Shared Function MessagesClosed(ByVal action As Action) As List(Of String)
-        Dim sTexts As New List(Of String)
-        Using t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
-                                       sTexts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                       f.Close()
-                                   Next
-                               End Sub
-            t.Start()
-            action()
-        End Using
-        Return sTexts
-    End Function
-
     ''' <summary>The vertices (easting, northing) of each ring in a KML file, in file order.</summary>
     Private Shared Function KMLRings(ByVal sFile As String) As List(Of Double()())
         Dim rings As New List(Of Double()())
@@ -70,7 +51,7 @@ Public Class MapTests
 
         File.WriteAllLines(Path.Combine(sDir, "site.pgw"), {"2", "0.5", "0", "-2", "500000", "4500000"})
         BaseMap = New BaseMap_str With {.sFile = Path.Combine(sDir, "site.png")}
-        Assert.Equal({"Error reading world file: rotation is not allowed."}, MessagesClosed(Sub() CallPrivate(Forms.frmMenu, "ShowImageMap")))
+        Assert.Equal({"Error reading world file: rotation is not allowed."}, DialogsClosed(Sub() CallPrivate(Forms.frmMenu, "ShowImageMap")))
         Assert.False(BaseMap.bGeoreferenced)
         Assert.Equal(0.0, BaseMap.dScale)
     End Sub
@@ -105,45 +86,83 @@ Public Class MapTests
         Assert.Equal(New Drawing.Point(1250, 2200), BaseMap.PointStackUnits)
     End Sub
 
-    <Fact>
-    Public Sub NoiseLevelsExportAsKMLCirclesWithTheirLegend()
-        StartBehindLicence()
-        Dim sFile As String = Path.Combine(NewFolder(), "noise.kml")
+    ''' <summary>
+    ''' Levels 70, 80 and 100 dB around a 100 dB source at 30 m whose stack top is 40 m above the
+    ''' receivers (in the units in use); frmMapSettings works out the radii and writes the KML.
+    ''' </summary>
+    Private Shared Sub WriteNoiseKML(ByVal oExport As KMLExport_str)
         bShowThermalRadiationMap = False
         bShowNoiseLevelMap = True
         With AcousticImpact
             .iStepsNumber = 1
             .rNoise = {100, 90}
             .rNoise30m = 100
-            .rStackHeight = 40
+            .rStackHeight = If(Options.Units = UnitsEnum.USC, 40 * 3.28084F, 40)
             .rCalculationHeight = 0
         End With
         ' The last level is not below the maximum (100 dB): it is left out of the circles and the legend.
         NoiseLevels = {New Level_str With {.Value = 70}, New Level_str With {.Value = 80}, New Level_str With {.Value = 100}}
         iNoiseLevels = 3
-        KMLExportNoise = New KMLExport_str With {.sFile = sFile, .pCentre = New Drawing.PointF(500000, 4500000), .iUTMZone = 32}
+        KMLExportNoise = oExport
 
         Using frm As New frmMapSettings
             frm.Show()
             CallPrivate(frm, "AssignLevels")
             CallPrivate(frm, "FindDistancesNoise", True, False)
             Dim bCreated As Boolean
-            Assert.Empty(MessagesClosed(Sub() frm.WriteKML(bCreated)))
+            Assert.Empty(DialogsClosed(Sub() frm.WriteKML(bCreated)))
             Assert.True(bCreated)
         End Using
+    End Sub
 
-        Assert.True(File.Exists(Path.ChangeExtension(sFile, ".bmp")))
-        ' Ranges 30 * 10^(30/20) and 30 * 10^(20/20) m from the stack top 40 m up: 948 and 297 m
-        ' on the ground, around the stack moved by up to 60 m (the evaluation copy's offset).
-        Dim rings As List(Of Double()()) = KMLRings(sFile)
-        Assert.Equal(2, rings.Count)
-        For i As Integer = 0 To 1
-            Dim e0, n0, e18, n18 As Double
-            GeogToUTM(rings(i)(0)(1), rings(i)(0)(0), e0, n0, 32)
-            GeogToUTM(rings(i)(18)(1), rings(i)(18)(0), e18, n18, 32)
-            Assert.Equal({948.0, 297.0}(i), Math.Sqrt((e0 - e18) ^ 2 + (n0 - n18) ^ 2) / 2, 0)
-            Assert.InRange((e0 + e18) / 2, 500000, 500060)
-            Assert.InRange((n0 + n18) / 2, 4500000, 4500060)
+    <Fact>
+    Public Sub NoiseLevelsExportAsKMLCirclesWithTheirLegendInBothUnitSystems()
+        For Each eUnits As UnitsEnum In {UnitsEnum.SI, UnitsEnum.USC}
+            StartBehindLicence()
+            Options.Units = eUnits
+            Dim sFile As String = Path.Combine(NewFolder(), "noise.kml")
+            WriteNoiseKML(New KMLExport_str With {.sFile = sFile, .pCentre = New Drawing.PointF(500000, 4500000), .iUTMZone = 32})
+
+            Assert.True(File.Exists(Path.ChangeExtension(sFile, ".bmp")))
+            ' Ranges 30 * 10^(30/20) and 30 * 10^(20/20) m from the stack top 40 m up: 948 and 297 m
+            ' on the ground, around the stack moved by up to 60 m (the evaluation copy's offset).
+            Dim rings As List(Of Double()()) = KMLRings(sFile)
+            Assert.Equal(2, rings.Count)
+            For i As Integer = 0 To 1
+                Dim e0, n0, e18, n18 As Double
+                GeogToUTM(rings(i)(0)(1), rings(i)(0)(0), e0, n0, 32)
+                GeogToUTM(rings(i)(18)(1), rings(i)(18)(0), e18, n18, 32)
+                Assert.Equal({948.0, 297.0}(i), Math.Sqrt((e0 - e18) ^ 2 + (n0 - n18) ^ 2) / 2, 0)
+                Assert.InRange((e0 + e18) / 2, 500000, 500060)
+                Assert.InRange((n0 + n18) / 2, 4500000, 4500060)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A centre given in longitude and latitude south of the equator: the contour circles and the
+    ''' stack are written at its latitude, whatever the (disabled) hemisphere box holds.
+    ''' </summary>
+    <Fact>
+    Public Sub LonLatCentreSouthOfTheEquatorGivesKMLAtItsLatitude()
+        StartBehindLicence()
+        Dim oSouth As New KMLExport_str With {.sFile = Path.Combine(NewFolder(), "noise.kml"), .pCentre = New Drawing.PointF(151.2F, -33.9F), .bCentreLonLat = True, .iUTMZone = -1}
+        WriteNoiseKML(oSouth)
+        Sizing.rDiameter = 2
+        Sizing.rHeight = 30
+        KMLStackExport = oSouth
+        KMLStackExport.sFile = Path.ChangeExtension(oSouth.sFile, ".stack.kml")
+        Using frm As New frmExportStack
+            frm.Show()
+            Dim bCreated As Boolean
+            frm.WriteStackKML(bCreated)
+            Assert.True(bCreated)
+        End Using
+        For Each sFile As String In {oSouth.sFile, KMLStackExport.sFile}
+            For Each ring As Double()() In KMLRings(sFile)
+                Assert.All(ring, Sub(p) Assert.InRange(p(1), -34.0, -33.8))
+                Assert.All(ring, Sub(p) Assert.InRange(p(0), 151.1, 151.3))
+            Next
         Next
     End Sub
 
@@ -168,6 +187,34 @@ Public Class MapTests
         Sizing.rDiameter = 6.56168
         Sizing.rHeight = 98.4252
         Assert.Equal(30.0, StackHeight(), 3)
+    End Sub
+
+    ''' <summary>
+    ''' The fly-over label of a thermal radiation map, as ticking frmImpattoTermico's box leaves
+    ''' it: the same flare given in USC shows the SI value at the pointer times the USC factor.
+    ''' </summary>
+    <Fact>
+    Public Sub ThermalFlyOverShowsTheValueInTheUnitsInUse()
+        Dim rValues(1) As Double
+        For Each eUnits As UnitsEnum In {UnitsEnum.SI, UnitsEnum.USC}
+            StartBehindLicence()
+            Options.Units = eUnits
+            Dim rLength As Single = If(eUnits = UnitsEnum.USC, 3.28084F, 1)
+            BaseMap = New BaseMap_str With {.dScale = 1, .PointIniPixels = New Drawing.Point(0, 100)}
+            With ThermalImpact
+                .rStackHeight = 30 * rLength : .rFlameLength = 50 * rLength : .rExitSpeed = 50 * rLength : .rWindSpeed = 8.94F * rLength
+                .rHeatReleased = 600000 * If(eUnits = UnitsEnum.USC, 3412.14F, 1) : .rFractionRadiated = 0.3
+                .bConstantTransmissivity = True : .rTransmissivity = 1 : .rWindDirection = 270 : .bFly = True
+            End With
+            bFirstFly = True
+            GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.frmMenu.picBaseMap, {New MouseEventArgs(MouseButtons.None, 0, 60, 100, 0)})
+            Dim sLabel As String = Forms.frmMenu.lblValue.Text
+            Assert.EndsWith(" " & sGetUnits(FlaresVariables.ThermalRadiation.ToString), sLabel)
+            rValues(eUnits) = Double.Parse(sLabel.Split(":"c).Last().Trim().Split(" "c)(0))
+        Next
+        ThermalImpact.bFly = False
+        Assert.InRange(rValues(0), 1, 10)
+        Assert.InRange(rValues(1) / rValues(0), 316.998 * 0.999, 316.998 * 1.001)
     End Sub
 
     <Fact>

@@ -59,4 +59,18 @@ Public Class SetupTests
         Assert.Empty(oErrors)
     End Sub
 
+    ''' <summary>
+    ''' The key filter lets a lone "." through: Options' check shows its message and keeps the value.
+    ''' </summary>
+    <Fact>
+    Public Sub OptionsRefuseALonePointWithTheirMessage()
+        StartBehindLicence()
+        Using oForm As New frmOptions
+            oForm.Show()
+            oForm.txtAirMolecularMass.Text = "."
+            Assert.Equal({"Insert a numeric value. The suggested value is 29."}, DialogsClosed(Sub() oForm.btnOk.PerformClick()))
+        End Using
+        Assert.Equal(29.0F, Options.rAirMolecularMass)
+    End Sub
+
 End Class

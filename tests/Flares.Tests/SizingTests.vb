@@ -21,57 +21,38 @@ Public Class SizingTests
     End Sub
 
     ''' <summary>
-    ''' As frmDimensionamento's OK: inputs into Sizing, clsSizing, results back into Sizing. Values
-    ''' in Options.Units; Z 1, fraction radiated 0.3, lower explosive limit 0.021.
+    ''' Types the inputs into frmDimensionamento, opened as Actions > Sizing opens it, and presses
+    ''' OK; the results window that OK opens is closed. Values in Options.Units; Mach 0.2, M 46.1,
+    ''' Z 1, k 1.1, lower explosive limit 0.021, fraction radiated 0.3 unless the table gives it.
     ''' </summary>
     Private Shared Sub Size(ByVal rWind As Single, ByVal rFlow As Single, ByVal rTemperature As Single, ByVal rPressure As Single, ByVal rHeat As Single, ByVal rAirTemperature As Single)
-        With Sizing
-            .rDesignWindSpeed = rWind : .rFlowRate = rFlow : .rTemperature = rTemperature : .rPressureTip = rPressure
-            .rMachNumber = 0.2 : .rMolecularMass = 46.1 : .rCompressibilityFactor = 1 : .rHeatCombustion = rHeat
-            .rRatioCp = 1.1 : .rFractionRadiated = 0.3 : .rAirTemperature = rAirTemperature : .rExplosiveLimit = 0.021
-        End With
-        Dim oSizing As New clsSizing
-        With oSizing
-            .Units = Options.Units : .CalculationMethod = Options.CalculationMethod : .AirMolecularMass = Options.rAirMolecularMass
-            .AllowableMaximumRadiation = Options.rAllowableMaximumRadiation : .AllowableRadiationDistance = Options.rAllowableRadiationDistance
-            .DesignCriteriaHorizontal = Options.bDesignCriteriaHorizontal : .DesignWindSpeed = Sizing.rDesignWindSpeed
-            .CompressibilityFactor = Sizing.rCompressibilityFactor : .FlowingTemperature = Sizing.rTemperature : .FlowRate = Sizing.rFlowRate
-            .FractionRadiated = Sizing.rFractionRadiated : .HeatCombustion = Sizing.rHeatCombustion : .MachNumber = Sizing.rMachNumber
-            .MolecularMass = Sizing.rMolecularMass : .PressureTip = Sizing.rPressureTip : .RatioCp = Sizing.rRatioCp : .Transmissivity = Sizing.rTransmissivity
-            If Options.CalculationMethod = MethodEnum.BrzustowskiSommer Then .ExplosiveLimit = Sizing.rExplosiveLimit : .AirTemperature = Sizing.rAirTemperature
-            .ModifyUnits()
-            .Sizing()
-            Sizing.rDiameter = .StackDiameter : Sizing.rHeight = .StackHeight : Sizing.rExitSpeed = .ExitSpeed : Sizing.rFlameLength = .FlameLength
-            Sizing.rHeatReleased = .HeatReleased : Sizing.rHorizontalDistanceToFlameCentre = .HorizontalDistanceToFlameCentre
-            Sizing.rVerticalDistanceToFlameCentre = .VerticalDistanceToFlameCentre
-        End With
+        Dim oForm As frmDimensionamento = Global.Flares.My.MyProject.Forms.frmDimensionamento
+        oForm.Show()
+        oForm.txtDesignWindSpeed.Text = rWind.ToString : oForm.txtFlussoMassa.Text = rFlow.ToString
+        oForm.txtTemperaturaVapore.Text = rTemperature.ToString : oForm.txtPressione.Text = rPressure.ToString
+        oForm.txtMach.Text = "0.2" : oForm.txtPesoMolare.Text = "46.1" : oForm.txtCompressibilita.Text = "1"
+        oForm.txtCaloreCombustione.Text = rHeat.ToString : oForm.txtRatioCp.Text = "1.1"
+        If Not oForm.chkFractionRadiated.Checked Then oForm.txtFractionRadiated.Text = "0.3"
+        oForm.txtAirTemperature.Text = rAirTemperature.ToString : oForm.txtExplosiveLimit.Text = "0.021"
+        Assert.Empty(DialogsClosed(Sub() oForm.btnOk.PerformClick()))
+        Assert.True(Sizing.bCalculated)
     End Sub
 
-    ''' <summary>As frmImpattoTermico's Insert then Calculate, receivers from rInitial every rStep.</summary>
-    Private Shared Sub Radiate(ByVal rInitial As Single, ByVal rStep As Single, ByVal iSteps As Integer, ByVal rTransmissivity As Single)
-        With ThermalImpact
-            .bConstantTransmissivity = True : .rTransmissivity = rTransmissivity : .rWindDirection = -999 : .rCalculationHeight = 0
-            .rWindSpeed = Sizing.rDesignWindSpeed : .rFractionRadiated = Sizing.rFractionRadiated : .rFlameLength = Sizing.rFlameLength
-            .rExitSpeed = Sizing.rExitSpeed : .rStackHeight = Sizing.rHeight : .rHeatReleased = Sizing.rHeatReleased
-            .rAirTemperature = Sizing.rAirTemperature : .rExplosiveLimit = Sizing.rExplosiveLimit : .rStackDiameter = Sizing.rDiameter
-            .rMolecularMass = Sizing.rMolecularMass : .rTemperature = Sizing.rTemperature
-            .rInitialDistance = rInitial : .rStep = rStep : .iStepsNumber = iSteps
-        End With
-        Dim oRadiation As New clsRadiation
-        With oRadiation
-            .Units = Options.Units : .CalculationMethod = Options.CalculationMethod : .AirMolecularMass = Options.rAirMolecularMass
-            .AirTemperature = ThermalImpact.rAirTemperature : .ConstantTransmissivity = True : .ExitSpeed = ThermalImpact.rExitSpeed
-            .StackHeight = ThermalImpact.rStackHeight : .FlowingTemperature = ThermalImpact.rTemperature : .MolecularMass = ThermalImpact.rMolecularMass
-            .ExplosiveLimit = ThermalImpact.rExplosiveLimit : .FlameLength = ThermalImpact.rFlameLength : .FractionRadiated = ThermalImpact.rFractionRadiated
-            .HeatReleased = ThermalImpact.rHeatReleased : .StackDiameter = ThermalImpact.rStackDiameter : .Transmissivity = ThermalImpact.rTransmissivity
-            .WindSpeed = ThermalImpact.rWindSpeed : .WindDirection = ThermalImpact.rWindDirection : .CalculationStep = ThermalImpact.rStep
-            .InitialDistance = ThermalImpact.rInitialDistance : .StepsNumber = ThermalImpact.iStepsNumber : .CalculationHeight = 0
-            .ModifyUnits()
-            .CalculateThermalRadiation()
-            ThermalImpact.rRadiation = .Radiation : ThermalImpact.rDistances = .Distances
-            ThermalImpact.rRadiantPointD = .RadiantPointD : ThermalImpact.rRadiantPointZ = .RadiantPointZ
-        End With
-    End Sub
+    ''' <summary>
+    ''' Opens frmImpattoTermico, presses Insert, types the transmissivity and the receivers (from
+    ''' rInitial every rStep) and presses Calculate. Returns the messages shown.
+    ''' </summary>
+    Private Shared Function Radiate(ByVal rInitial As Single, ByVal rStep As Single, ByVal iSteps As Integer, ByVal rTransmissivity As Single) As List(Of String)
+        Using oForm As New frmImpattoTermico
+            oForm.Show()
+            oForm.btnInsert.PerformClick()
+            oForm.txtTrasmissivita.Text = rTransmissivity.ToString
+            oForm.txtDistanzaIniziale.Text = rInitial.ToString
+            oForm.txtPassoCalcolo.Text = rStep.ToString
+            oForm.txtNPassi.Text = iSteps.ToString
+            Return DialogsClosed(Sub() oForm.btnCalculate.PerformClick())
+        End Using
+    End Function
 
     <Fact>
     Public Sub SimpleSizingMeetsTheAllowableRadiationAndGivesTheSameStackInUSC()
@@ -101,9 +82,7 @@ Public Class SizingTests
         Assert.InRange(Sizing.rVerticalDistanceToFlameCentre, 30.4 * 0.85, 30.4 * 1.15)
         Assert.InRange(Sizing.rHeight, 87 * 0.85, 87 * 1.15)
 
-        Dim sFile As String = Options.sTemporaryFilesFolder & "SizingParameters.txt"
-        Using oForm As New frmDimTorcia : oForm.WriteSizingParameters(sFile) : End Using
-        Dim sText As String = File.ReadAllText(sFile)
+        Dim sText As String = File.ReadAllText(Options.sTemporaryFilesFolder & "SizingParameters.txt")
         Assert.Contains("Calculation method: Brzustowski & Sommer", sText)
         Assert.Contains("Transmissivity: 1.000", sText)
         Assert.Contains("Stack height: " & Sizing.rHeight.ToString("f1"), sText)
@@ -124,10 +103,39 @@ Public Class SizingTests
             Dim dExpected As Double = 0.8 * 0.3 * Sizing.rHeatReleased / (4 * Math.PI * ((100 - ThermalImpact.rRadiantPointD) ^ 2 + ThermalImpact.rRadiantPointZ ^ 2))
             Assert.InRange(r(4), dExpected * 0.999, dExpected * 1.001)
 
-            Dim sFile As String = Options.sTemporaryFilesFolder & "ThermalRadiation.txt"
-            Using oForm As New frmImpattoTermico : oForm.WriteThermalImpact(sFile) : End Using
-            Assert.Contains("100.00  " & r(4).ToString("f3"), File.ReadAllText(sFile))
+            Assert.Contains("100.00  " & r(4).ToString("f3"), File.ReadAllText(Options.sTemporaryFilesFolder & "ThermalRadiation.txt"))
         Next
+    End Sub
+
+    ''' <summary>
+    ''' The fraction radiated from the gas and burner table (methane, 1.9 cm: 0.16). After the
+    ''' project is saved and loaded again on a new start, the form, opened with ShowDialog as the
+    ''' menu opens it, shows the tick, the burner and the fraction, and OK gives the same stack.
+    ''' </summary>
+    <Fact>
+    Public Sub GasAndBurnerSizingReopensFromAProjectWithTheSameStack()
+        SetUp(UnitsEnum.SI, MethodEnum.Simple, 6.3, 45.7)
+        With Global.Flares.My.MyProject.Forms.frmDimensionamento
+            .Show()
+            .chkFractionRadiated.Checked = True
+            .cmbGas.Text = "Methane"
+            .cmbBurnerDiameter.Text = "1.900"
+        End With
+        Size(8.94, 45359, 422.2, 101.3, 50000, 0)
+        Dim rHeight As Single = Sizing.rHeight
+        sConfigurationFile = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".flares")
+        CreateXmlFile().Save(sConfigurationFile)
+        TestSetup.StartBehindLicence()
+        Assert.True(bLoadConfiguration())
+        File.Delete(sConfigurationFile)
+
+        Dim oForm As frmDimensionamento = Global.Flares.My.MyProject.Forms.frmDimensionamento
+        DialogsClosed(Sub() oForm.ShowDialog())
+        oForm.Show()
+        Assert.True(oForm.chkFractionRadiated.Checked)
+        Assert.Equal({"Methane", "1.900", "0.16"}, {oForm.cmbGas.Text, oForm.cmbBurnerDiameter.Text, oForm.txtFractionRadiated.Text})
+        DialogsClosed(Sub() oForm.btnOk.PerformClick())
+        Assert.Equal(rHeight, Sizing.rHeight)
     End Sub
 
     ''' <summary>Beyond the flame's reach any height meets the limit: the stack stays at the 0.1 m floor.</summary>
