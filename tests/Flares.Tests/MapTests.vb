@@ -159,8 +159,9 @@ Public Class MapTests
             Assert.True(bCreated)
         End Using
         For Each sFile As String In {oSouth.sFile, KMLStackExport.sFile}
-            Assert.NotEmpty(KMLRings(sFile))
-            For Each ring As Double()() In KMLRings(sFile)
+            Dim rings As List(Of Double()()) = KMLRings(sFile)
+            Assert.NotEmpty(rings)
+            For Each ring As Double()() In rings
                 Assert.All(ring, Sub(p) Assert.InRange(p(1), -34.0, -33.8))
                 Assert.All(ring, Sub(p) Assert.InRange(p(0), 151.1, 151.3))
             Next
