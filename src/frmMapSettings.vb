@@ -56,6 +56,7 @@ Public Class frmMapSettings
         End If
 
         ' POPULATE FONT'S COMBOS
+        cmbFontSize.Items.Clear()
         For iSize As Integer = 4 To 40
             cmbFontSize.Items.Add(iSize)
         Next
@@ -63,6 +64,7 @@ Public Class frmMapSettings
 
         font = New Drawing.Text.InstalledFontCollection
         lstFamilies = font.Families
+        cmbFontFamily.Items.Clear()
         For Each fontFamily In lstFamilies
             cmbFontFamily.Items.Add(fontFamily.Name)
         Next
@@ -694,6 +696,11 @@ Public Class frmMapSettings
             rQ = ThermalImpact.rFractionRadiated * ThermalImpact.rHeatReleased / (4 * Math.PI)
             If Not ThermalImpact.bConstantTransmissivity Then
                 rQ = rQ * 1.3030082627588127 / ThermalImpact.rRelativeHumidity ^ 0.0625
+                ' This rule holds for kW, kW/m2 and metres: under USC rQ / level is brought to SI
+                ' here and the range to feet below.
+                If Options.Units = UnitsEnum.USC Then
+                    rQ = CSng(rQ * UnitsConversionTable(VariableUnitsTable(FlaresVariables.ThermalRadiation.ToString)) / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Power.ToString)))
+                End If
             End If
 
             For i = 0 To iRadiationLevels - 1
@@ -704,6 +711,9 @@ Public Class frmMapSettings
                     rRange = CSng(Math.Sqrt(rQ * ThermalImpact.rTransmissivity / RadiationLevels(i).Value))
                 Else
                     rRange = CSng((rQ / RadiationLevels(i).Value) ^ 0.4848484992980957)
+                    If Options.Units = UnitsEnum.USC Then
+                        rRange = CSng(rRange * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
+                    End If
                 End If
                 ' The range is a slant distance from the elevated radiant point, so its height is
                 ' removed as in a right triangle. A range of 10 at height 6 gives 100 - 36 = 64,

@@ -137,6 +137,42 @@ Public Class MapTests
                 Assert.InRange((n0 + n18) / 2, 4500000, 4500060)
             Next
         Next
+        ' Opened again from the menu, the form keeps one entry per font size and family.
+        For i As Integer = 1 To 3
+            DialogsClosed(Sub() Forms.frmMapSettings.ShowDialog())
+        Next
+        Assert.Equal(37, Forms.frmMapSettings.cmbFontSize.Items.Count)
+        Assert.Equal(New Drawing.Text.InstalledFontCollection().Families.Length, Forms.frmMapSettings.cmbFontFamily.Items.Count)
+    End Sub
+
+    ''' <summary>
+    ''' A 600 MW flare radiating 0.3 of it from 30 m above the receivers, with transmissivity from
+    ''' 50 % relative humidity: the ranges to 1.6, 3.2 and 6.3 kW/m2 are 83.2, 59.5 and 42.8 m, so
+    ''' the contour radii are 78, 51 and 31 m, given in either unit system.
+    ''' </summary>
+    <Fact>
+    Public Sub ThermalContoursWithHumidityHaveTheSameRadiiInBothUnitSystems()
+        For Each eUnits As UnitsEnum In {UnitsEnum.SI, UnitsEnum.USC}
+            StartBehindLicence()
+            Options.Units = eUnits
+            Dim rFlux As Single = If(eUnits = UnitsEnum.USC, 316.998F, 1)
+            bShowThermalRadiationMap = True
+            bShowNoiseLevelMap = False
+            With ThermalImpact
+                .iStepsNumber = 1 : .rRadiation = {10 * rFlux, 5 * rFlux}
+                .rHeatReleased = 600000 * If(eUnits = UnitsEnum.USC, 3412.14F, 1) : .rFractionRadiated = 0.3
+                .bConstantTransmissivity = False : .rRelativeHumidity = 50
+                .rRadiantPointZ = 30 * If(eUnits = UnitsEnum.USC, 3.28084F, 1)
+            End With
+            RadiationLevels = {New Level_str With {.Value = 1.6F * rFlux}, New Level_str With {.Value = 3.2F * rFlux}, New Level_str With {.Value = 6.3F * rFlux}}
+            iRadiationLevels = 3
+            Using frm As New frmMapSettings
+                frm.Show()
+                CallPrivate(frm, "AssignLevels")
+                CallPrivate(frm, "FindDistancesThermalRadiation", True, False)
+                Assert.Equal({78, 51, 31}, GetType(frmMapSettings).GetField("rRadii", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm))
+            End Using
+        Next
     End Sub
 
     ''' <summary>
