@@ -169,8 +169,8 @@ Public Class frmFlueGas
 
     Private Sub lstViewStream_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstViewStream.SelectedIndexChanged
 
-        ' iSel is -1 while no row is selected.
-        iSel = -1
+        ' While no row is selected, iSel stays on the substance shown in the combo.
+        iSel = cmbSubstance.SelectedIndex
 
         If lstViewStream.SelectedIndices.Count > 0 Then
 
@@ -275,7 +275,7 @@ Public Class frmFlueGas
 
     Private Sub lstViewAir_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstViewAir.SelectedIndexChanged
 
-        iSelAir = -1
+        iSelAir = cmbSubstanceAir.SelectedIndex
 
         If lstViewAir.SelectedIndices.Count > 0 Then
 
@@ -570,6 +570,14 @@ Public Class frmFlueGas
             MessageBox.Show("Select the flare smoking type.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Function
         End If
+        '
+        '*** VOC destruction efficiency ***
+        If Not chkVOC_AP42.Checked AndAlso Not IsValidDouble(txtDestructionEfficiency, _
+                "Insert a numeric value for the destruction efficiency.", _
+                "Insert a numeric value for the destruction efficiency.", _
+                Nothing, 0, Double.MinValue, Double.MaxValue, "") Then
+            Exit Function
+        End If
 
 
         '
@@ -607,6 +615,14 @@ Public Class frmFlueGas
         If Not IsValidDouble(txtStackVelocity, _
                 "Insert a numeric value for the stack exit velocity.", _
                 "Insert a numeric value for the stack exit velocity.", _
+                Nothing, 0, Double.MinValue, Double.MaxValue, "") Then
+            Exit Function
+        End If
+        '
+        '*** Heat lost radiating ***
+        If Not IsValidDouble(txtPercentLostRadiating, _
+                "Insert a numeric value for the heat lost radiating.", _
+                "Insert a numeric value for the heat lost radiating.", _
                 Nothing, 0, Double.MinValue, Double.MaxValue, "") Then
             Exit Function
         End If

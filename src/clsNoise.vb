@@ -182,16 +182,16 @@ Public Class clsNoise
         Dim i As Integer
         Dim Max As Integer = rPressure.GetUpperBound(0)
         ' Ratios outside the table take the end values rather than being extrapolated.
-        If AcousticImpact.rPressureRatio <= rPressure(0) Then
+        If m_PressureRatio <= rPressure(0) Then
             rDeltaNoise = r30Noise(0)
-        ElseIf AcousticImpact.rPressureRatio >= rPressure(Max) Then
+        ElseIf m_PressureRatio >= rPressure(Max) Then
             rDeltaNoise = r30Noise(Max)
         Else
             For i = 0 To Max - 1
                 ' Since the table ascends, only one interval matches. For example, ratio 2.0 lies
                 ' between 1.9303 and 2.0364 and gives 38.5693 + 20.51 * 0.0697 ≈ 40.0.
-                If (rPressure(i) <= AcousticImpact.rPressureRatio) And (AcousticImpact.rPressureRatio < rPressure(i + 1)) Then
-                    rDeltaNoise = CSng((((r30Noise(i + 1) - r30Noise(i)) / (rPressure(i + 1) - rPressure(i))) * (AcousticImpact.rPressureRatio - rPressure(i)) + r30Noise(i)))
+                If (rPressure(i) <= m_PressureRatio) And (m_PressureRatio < rPressure(i + 1)) Then
+                    rDeltaNoise = CSng((((r30Noise(i + 1) - r30Noise(i)) / (rPressure(i + 1) - rPressure(i))) * (m_PressureRatio - rPressure(i)) + r30Noise(i)))
                 End If
             Next
         End If
@@ -240,12 +240,14 @@ Public Class clsNoise
     Public ReadOnly Property Distances() As Single()
         Get
             Dim i As Integer
+            ' The stored distances stay in internal units, so every read converts them afresh.
+            Dim rDistances() As Single = CType(m_Distances.Clone(), Single())
             If m_Units = 1 Then
                 For i = 0 To m_StepsNumber
-                    m_Distances(i) = CSng(m_Distances(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
+                    rDistances(i) = CSng(m_Distances(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
                 Next
             End If
-            Return m_Distances
+            Return rDistances
         End Get
     End Property
     ''' <summary>

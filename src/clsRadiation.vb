@@ -297,24 +297,27 @@ Public Class clsRadiation
     Public ReadOnly Property Distances() As Single()
         Get
             Dim i As Integer
-            ' Only m_Units = 1 converts outputs back to display units.
+            ' Only m_Units = 1 converts outputs back to display units, into a copy, so the stored
+            ' values stay in internal units and every read converts them afresh.
+            Dim rDistances() As Single = CType(m_Distances.Clone(), Single())
             If m_Units = 1 Then
                 For i = 0 To m_StepsNumber
-                    m_Distances(i) = CSng(m_Distances(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
+                    rDistances(i) = CSng(m_Distances(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
                 Next
             End If
-            Return m_Distances
+            Return rDistances
         End Get
     End Property
     Public ReadOnly Property Radiation() As Single()
         Get
             Dim i As Integer
+            Dim rRadiation() As Single = CType(m_Radiation.Clone(), Single())
             If m_Units = 1 Then
                 For i = 0 To m_StepsNumber
-                    m_Radiation(i) = CSng(m_Radiation(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.ThermalRadiation.ToString)))
+                    rRadiation(i) = CSng(m_Radiation(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.ThermalRadiation.ToString)))
                 Next
             End If
-            Return m_Radiation
+            Return rRadiation
         End Get
     End Property
     Public ReadOnly Property RadiantPointD() As Single

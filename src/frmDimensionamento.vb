@@ -74,6 +74,9 @@ Friend Class frmDimensionamento
         ElseIf Not IsNumeric(txtFlussoMassa.Text) OrElse CSng(txtFlussoMassa.Text) < 0 Then
 			txtIssueError(txtFlussoMassa, "Invalid FLOW RATE value.")
 
+		ElseIf Not IsNumeric(txtTemperaturaVapore.Text) Then
+			txtIssueError(txtTemperaturaVapore, "Invalid FLOWING TEMPERATURE value.")
+
 		ElseIf Not IsNumeric(txtPressione.Text) OrElse CSng(txtPressione.Text) < 0 Then 
 			txtIssueError(txtPressione, "Invalid PRESSURE AT FLARE TIP value.")
 
@@ -174,6 +177,7 @@ Friend Class frmDimensionamento
 		cmbBurnerDiameter.Text = Sizing.rBurnerDiameter.ToString("f3")
 		chkFractionRadiated.Checked = Sizing.bFractionFromGasAndDiameter
 		cmbGas.Enabled = Sizing.bFractionFromGasAndDiameter
+		cmbBurnerDiameter.Enabled = Sizing.bFractionFromGasAndDiameter
 		FillTextField(txtFractionRadiated, Sizing.rFractionRadiated)
 
 	End Sub

@@ -190,7 +190,7 @@ Friend Class frmImpattoAcustico
             txtIssueError(txtNPassi, "Invalid NUMBER OF STEPS value.")
         ElseIf CType(txtNPassi.Text, Integer) > 500 Then
             txtIssueError(txtNPassi, "The MAXIMUM NUMBER OF STEPS is " & (500).ToString & ".")
-        ElseIf CType(txtCalculationHeight.Text, Integer) > 500 Then
+        ElseIf Not IsNumeric(txtCalculationHeight.Text) OrElse CType(txtCalculationHeight.Text, Single) > 500 Then
             txtIssueError(txtCalculationHeight, "Invalid CALCULATION HEIGHT value.")
         ElseIf Not IsNumeric(txtPesoMolare.Text) OrElse CType(txtPesoMolare.Text, Single) < 0 Then
             txtIssueError(txtPesoMolare, "Invalid MOLECULAR WEIGHT value.")

@@ -415,7 +415,7 @@ Friend Class frmImpattoTermico
 
                 If bTextFieldIsEmpty(txtTrasmissivita, sEmpty) Then Exit Function
 
-                If Not IsNumeric(txtTrasmissivita.Text) OrElse CSng(txtTrasmissivita.Text) < 0 _
+                If Not IsNumeric(txtTrasmissivita.Text) OrElse CSng(txtTrasmissivita.Text) <= 0 _
                     OrElse CSng(txtTrasmissivita.Text) > 1 Then
 
                     oText = txtTrasmissivita
@@ -516,7 +516,7 @@ Friend Class frmImpattoTermico
                 txtNPassi = oText
 
             ElseIf Not IsNumeric(txtCalculationHeight.Text) _
-                OrElse CInt(txtCalculationHeight.Text) < 0 Then
+                OrElse CSng(txtCalculationHeight.Text) < 0 Then
 
                 oText = txtCalculationHeight
                 sNonNeg = "Invalid CALCULATION HEIGHT value."

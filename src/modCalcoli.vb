@@ -104,8 +104,8 @@ Partial Module modCalcoli
         DYR(35) = 0.9671
         DYR(36) = 0.9671
         DYR(37) = 0.9688
-        DYR(38) = 0.9723
-        DYR(39) = 0.9705
+        DYR(38) = 0.9705
+        DYR(39) = 0.9723
         DYR(40) = 0.9723
 
         'SpeedRatio per DY

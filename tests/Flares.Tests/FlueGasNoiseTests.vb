@@ -9,7 +9,7 @@ Public Class FlueGasNoiseTests
     ''' rLength on the receiver plane of the stack top. The results are in AcousticImpact; returns
     ''' the messages shown.
     ''' </summary>
-    Private Function RunNoise(ByVal rFlow As Single, ByVal rTemperature As Single, ByVal rLength As Single, ByVal rPressureRatio As Single) As List(Of String)
+    Private Function RunNoise(ByVal rFlow As Single, ByVal rTemperature As Single, ByVal rLength As Single, ByVal rPressureRatio As Single, Optional ByVal sCalculationHeight As String = "0") As List(Of String)
         Using oForm As New frmImpattoAcustico
             oForm.Show()
             oForm.txtFlussoMassa.Text = rFlow.ToString
@@ -21,7 +21,7 @@ Public Class FlueGasNoiseTests
             oForm.txtPassoCalcolo.Text = rLength.ToString
             oForm.txtNPassi.Text = "3"
             oForm.txtAltezzaCamino.Text = "0"
-            oForm.txtCalculationHeight.Text = "0"
+            oForm.txtCalculationHeight.Text = sCalculationHeight
             Return DialogsClosed(Sub() oForm.btnCalculate.PerformClick())
         End Using
     End Function
@@ -70,12 +70,31 @@ Public Class FlueGasNoiseTests
     End Sub
 
     ''' <summary>
+    ''' clsNoise takes the pressure ratio set on it, and its distances read twice in USC are the
+    ''' same. A calculation height that is no number is refused with a message.
+    ''' </summary>
+    <Fact>
+    Public Sub NoiseObjectKeepsItsInputsAndHeightMustBeANumber()
+        TestSetup.StartBehindLicence()
+        Dim rC As Double = 91.2 * Math.Sqrt(1.4 * 500 / 29)
+        Dim oNoise As New clsNoise With {.Units = UnitsEnum.USC, .PressureRatio = 2.0, .RatioCp = 1.4, .MolecularMass = 29,
+            .FlowingTemperature = 500 * 1.8, .FlowRate = 36000 * 2.20462, .InitialDistance = 30 * 3.28084, .CalculationStep = 30 * 3.28084, .Stepsnumber = 1}
+        oNoise.ModifyUnits()
+        oNoise.CalculateNoiseLevel()
+        Assert.Equal(39.9989 + 10 * Math.Log10(36000 * rC * rC / 7200), oNoise.Noise30m, 2)
+        Assert.Equal(60 * 3.28084, oNoise.Distances(1), 1)
+        Assert.Equal(60 * 3.28084, oNoise.Distances(1), 1)
+
+        Assert.Equal({"Invalid CALCULATION HEIGHT value."}, RunNoise(36000, 500, 30, 2.0, "."))
+    End Sub
+
+    ''' <summary>
     ''' Opens frmFlueGas (after iEarlierOpenings openings with ShowDialog, as frmMenu opens it,
     ''' closed at once), adds each substance with its volume percent, types 10% excess air, 3%
-    ''' reference O2, non-smoking flare, AP-42 VOC factor and the default stack values, then presses
-    ''' Calculate. Returns the default stack temperature shown.
+    ''' reference O2, non-smoking flare, AP-42 VOC factor and the default stack values, runs
+    ''' oBeforeCalculate if given, then presses Calculate. Returns the stack temperature shown.
     ''' </summary>
-    Private Function RunFlueGas(ByVal sMassFlowRate As String, ByVal sNames() As String, ByVal rPercents() As Single, Optional ByVal iEarlierOpenings As Integer = 0) As String
+    Private Function RunFlueGas(ByVal sMassFlowRate As String, ByVal sNames() As String, ByVal rPercents() As Single, Optional ByVal iEarlierOpenings As Integer = 0, Optional ByVal oBeforeCalculate As Action(Of frmFlueGas) = Nothing) As String
         Using oForm As New frmFlueGas
             For i As Integer = 1 To iEarlierOpenings
                 DialogsClosed(Sub() oForm.ShowDialog())
@@ -94,6 +113,7 @@ Public Class FlueGasNoiseTests
             oForm.cmbSmoke.SelectedIndex = SmokingTypeEnum.NonSmoking
             oForm.chkVOC_AP42.Checked = True
             oForm.btnDefault.PerformClick()
+            If oBeforeCalculate IsNot Nothing Then oBeforeCalculate(oForm)
             oForm.btnOk.PerformClick()
             Return oForm.txtStackTemperature.Text
         End Using
@@ -194,6 +214,35 @@ Public Class FlueGasNoiseTests
         RunFlueGas("1000", {"Methane", "Carbon_dioxide"}, {50, 50})
         Assert.Equal(0.1, FlueGasSubstances(2).rMols, 4)
         Near(2.2 * 79 / 21 / 2, FlueGasSubstances(0).rMols)
+    End Sub
+
+    ''' <summary>
+    ''' Calculate with the heat lost radiating or the typed destruction efficiency left empty asks
+    ''' for it. With no row selected in a list, Add edits the substance shown in its combo.
+    ''' </summary>
+    <Fact>
+    Public Sub FlueGasAsksForEmptyFieldsAndAddsWithNoRowSelected()
+        TestSetup.StartBehindLicence()
+        RunFlueGas("1000", {"Methane", "Propane"}, {80, 20}, 0,
+            Sub(oForm)
+                oForm.txtPercentLostRadiating.Text = ""
+                Assert.Equal({"Insert a numeric value for the heat lost radiating."}, DialogsClosed(Sub() oForm.btnOk.PerformClick()))
+                oForm.txtPercentLostRadiating.Text = "55"
+                oForm.chkVOC_AP42.Checked = False
+                oForm.txtDestructionEfficiency.Text = ""
+                Assert.Equal({"Insert a numeric value for the destruction efficiency."}, DialogsClosed(Sub() oForm.btnOk.PerformClick()))
+                oForm.txtDestructionEfficiency.Text = "98"
+
+                oForm.lstViewStream.Items(1).Selected = True
+                oForm.lstViewStream.Items(1).Selected = False
+                oForm.txtAmount.Text = "0"
+                Assert.Empty(DialogsClosed(Sub() oForm.btnAdd.PerformClick()))
+                Assert.Equal("0", oForm.lstViewStream.Items(1).SubItems(1).Text)
+                oForm.lstViewAir.Items(0).Selected = True
+                oForm.lstViewAir.Items(0).Selected = False
+                Assert.Empty(DialogsClosed(Sub() oForm.btnAddAir.PerformClick()))
+            End Sub)
+        Assert.Equal(1.4, FlueGasSubstances(1).rMols, 4)
     End Sub
 
 End Class

@@ -146,4 +146,29 @@ Public Class SizingTests
         Assert.Equal(0.1F, Sizing.rHeight)
     End Sub
 
+    ''' <summary>
+    ''' A flowing temperature that is no number is refused with a message. clsRadiation's distances
+    ''' and radiation read twice in USC are the same.
+    ''' </summary>
+    <Fact>
+    Public Sub NonNumericTemperatureIsRefusedAndRadiationReadsTwiceTheSame()
+        SetUp(UnitsEnum.SI, MethodEnum.Simple, 6.3, 45.7)
+        Size(8.94, 45359, 422.2, 101.3, 50000, 0)
+        Dim oForm As frmDimensionamento = Global.Flares.My.MyProject.Forms.frmDimensionamento
+        oForm.Show()
+        oForm.txtTemperaturaVapore.Text = "-"
+        Assert.Equal({"Invalid FLOWING TEMPERATURE value."}, DialogsClosed(Sub() oForm.btnOk.PerformClick()))
+        oForm.Close()
+
+        Dim oRadiation As New clsRadiation With {.Units = UnitsEnum.USC, .FractionRadiated = 0.3, .HeatReleased = 100000 * f(FlaresVariables.Power),
+            .ExitSpeed = 50 * f(FlaresVariables.Speed), .Transmissivity = 1, .ConstantTransmissivity = True, .InitialDistance = 100 * f(FlaresVariables.Distance), .StepsNumber = 1}
+        oRadiation.ModifyUnits()
+        oRadiation.CalculateThermalRadiation()
+        Dim rRadiation As Single = oRadiation.Radiation(0)
+        Assert.Equal(0.3 * 100000 / (4 * Math.PI * 100 * 100) * f(FlaresVariables.ThermalRadiation), rRadiation, 1)
+        Assert.Equal(rRadiation, oRadiation.Radiation(0))
+        Assert.Equal(100 * f(FlaresVariables.Distance), oRadiation.Distances(0), 1)
+        Assert.Equal(100 * f(FlaresVariables.Distance), oRadiation.Distances(0), 1)
+    End Sub
+
 End Class
