@@ -50,7 +50,8 @@ Friend Class frmAbout
         si = "All rights reserved"
         gr.DrawString(si, MyFont, brush, x, y) : y = y + 22
 
-        brush = Nothing
-        gr = Nothing
+        brush.Dispose() : brush = Nothing
+        gr.Dispose() : gr = Nothing
+        MyFont.Dispose()
     End Sub
 End Class

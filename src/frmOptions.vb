@@ -91,7 +91,9 @@ Public Class frmOptions
         ' directly.
         If Not Options.sTemporaryFilesFolder.EndsWith("\") Then Options.sTemporaryFilesFolder &= "\"
         Options.rAllowableMaximumRadiation = CSng(txtMaximumRadiation.Text)
-        Options.rAllowableRadiationDistance = CSng(txtDistance.Text)
+        ' The distance is only checked for the horizontal criterion. Under the flame-centre
+        ' criterion a field left empty keeps the stored value.
+        If IsNumeric(txtDistance.Text) Then Options.rAllowableRadiationDistance = CSng(txtDistance.Text)
         Options.bDesignCriteriaHorizontal = optHorizontalDistance.Checked
         Options.bDesignCriteriaVertical = optUnderFlameCentre.Checked
         Options.rAirMolecularMass = CSng(txtAirMolecularMass.Text)
@@ -205,6 +207,27 @@ Public Class frmOptions
                     Exit Function
                 End If
             End If
+            ' Save converts latitude, longitude and time zone when both coordinates are given.
+            If txtLatitude.Text <> String.Empty And txtLongitude.Text <> String.Empty Then
+                If Not IsNumeric(txtLatitude.Text) Then
+                    sMessage = "Insert a valid numeric value for latitude."
+                    oTextField = txtLatitude
+                    txtIssueError(oTextField, sMessage)
+                    Exit Function
+                End If
+                If Not IsNumeric(txtLongitude.Text) Then
+                    sMessage = "Insert a valid numeric value for longitude."
+                    oTextField = txtLongitude
+                    txtIssueError(oTextField, sMessage)
+                    Exit Function
+                End If
+                If Not IsNumeric(txtTimeZone.Text) Then
+                    sMessage = "Insert a valid numeric value for time zone."
+                    oTextField = txtTimeZone
+                    txtIssueError(oTextField, sMessage)
+                    Exit Function
+                End If
+            End If
         End If
 
         bCheckInput = True
@@ -247,7 +270,7 @@ Public Class frmOptions
             ' reselecting the same units would scale the numbers a second time.
             If sCurrentUnits <> sUnits(UnitsEnum.SI) Then
                 ' Changes values if the previous units were not SI
-                If txtMaximumRadiation.Text.Trim <> String.Empty Then
+                If IsNumeric(txtMaximumRadiation.Text) Then
                     Dim radiation As Single
                     Dim SIradiation As Single
                     radiation = CSng(txtMaximumRadiation.Text)
@@ -257,14 +280,14 @@ Public Class frmOptions
                     SIradiation = CSng(radiation / UnitsConversionTable(sRadiationUnits))
                     txtMaximumRadiation.Text = SIradiation.ToString
                 End If
-                If txtDistance.Text.Trim <> String.Empty Then
+                If IsNumeric(txtDistance.Text) Then
                     Dim distance As Single
                     Dim SIdistance As Single
                     distance = CSng(txtDistance.Text)
                     SIdistance = CSng(distance / UnitsConversionTable(sDistanceUnits))
                     txtDistance.Text = SIdistance.ToString
                 End If
-                If txtMaximumSolarRadiation.Text.Trim <> String.Empty Then
+                If IsNumeric(txtMaximumSolarRadiation.Text) Then
                     Dim sradiation As Single
                     Dim SIsradiation As Single
                     sradiation = CSng(txtMaximumSolarRadiation.Text)
@@ -284,21 +307,21 @@ Public Class frmOptions
             lblDistanceUnits.Text = sImpDistanceUnits
             If sCurrentUnits <> sUnits(UnitsEnum.USC) Then
                 ' Changes values if the previous units were not Imperial
-                If txtMaximumRadiation.Text.Trim <> String.Empty Then
+                If IsNumeric(txtMaximumRadiation.Text) Then
                     Dim radiation As Single
                     Dim Impradiation As Single
                     radiation = CSng(txtMaximumRadiation.Text)
                     Impradiation = CSng(radiation * UnitsConversionTable(sRadiationUnits))
                     txtMaximumRadiation.Text = Impradiation.ToString
                 End If
-                If txtDistance.Text.Trim <> String.Empty Then
+                If IsNumeric(txtDistance.Text) Then
                     Dim Distance As Single
                     Dim Impdistance As Single
                     Distance = CSng(txtDistance.Text)
                     Impdistance = CSng(Distance * UnitsConversionTable(sDistanceUnits))
                     txtDistance.Text = Impdistance.ToString
                 End If
-                If txtMaximumSolarRadiation.Text.Trim <> String.Empty Then
+                If IsNumeric(txtMaximumSolarRadiation.Text) Then
                     Dim sradiation As Single
                     Dim Impsradiation As Single
                     sradiation = CSng(txtMaximumSolarRadiation.Text)
@@ -473,10 +496,8 @@ Public Class frmOptions
                 iShortWave = Math.Max(iShortWave, Solar.rShortWave)
                 If chkWriteFile.Checked Then
                     Dim sRecord As String
-                    ' The date is built with no kind, and ToLocalTime treats that as UTC. The date
-                    ' column is therefore shifted by the machine's UTC offset, while iJd and the
-                    ' hour passed to SunPosition are not.
-                    sRecord = dToday.ToLocalTime & "," & iJd.ToString & ","
+                    ' The date is the same local hour that iJd and SunPosition use.
+                    sRecord = dToday & "," & iJd.ToString & ","
                     sRecord &= rLatitude.ToString & "," & rLongitude.ToString & ","
                     sRecord &= Solar.rAltitude.ToString & ","
                     sRecord &= Solar.rAzimuth.ToString & ","

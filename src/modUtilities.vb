@@ -65,6 +65,9 @@ Module modUtilities
                         ' C'è già almeno un segno meno
                         CodiceASCII = 0
                     End If
+                Else
+                    ' Any other code below 48 is rejected too.
+                    CodiceASCII = 0
                 End If
             End If
         End If
@@ -129,6 +132,7 @@ Module modUtilities
         Try
             MyWebReq = System.Net.WebRequest.Create(myUri)
             myWebResp = MyWebReq.GetResponse()
+            myWebResp.Close()
         Catch ex As Exception
             WebSiteIsAvailable = False
         End Try

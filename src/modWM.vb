@@ -24,6 +24,7 @@ Module modWM
         ' Draw the watermark.
         Dim gr As Graphics = Graphics.FromImage(result_bm)
         gr.DrawImage(watermark_bm, x, y)
+        gr.Dispose()
     End Sub
 
 End Module

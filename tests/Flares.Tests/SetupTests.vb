@@ -1,5 +1,6 @@
 ''' <summary>
-''' modSetup: the unit tables, and the unit labels of the calculation forms.
+''' modSetup: the unit tables, and the unit labels of the calculation forms; Options and the shared
+''' input and web helpers.
 ''' </summary>
 <Collection("Flares")>
 Public Class SetupTests
@@ -71,6 +72,84 @@ Public Class SetupTests
             Assert.Equal({"Insert a numeric value. The suggested value is 29."}, DialogsClosed(Sub() oForm.btnOk.PerformClick()))
         End Using
         Assert.Equal(29.0F, Options.rAirMolecularMass)
+    End Sub
+
+    ''' <summary>
+    ''' A lone "." kept through a change of units, or an empty time zone, gets its message on OK; an
+    ''' empty distance under the flame-centre criterion keeps the stored one.
+    ''' </summary>
+    <Fact>
+    Public Sub OptionsShowTheirMessagesAndSave()
+        StartBehindLicence()
+        Using oForm As New frmOptions
+            oForm.Show()
+            oForm.chkSolarRadiation.Checked = True
+            oForm.txtMaximumSolarRadiation.Text = "1"
+            For Each oField As TextBox In {oForm.txtMaximumRadiation, oForm.txtDistance, oForm.txtMaximumSolarRadiation}
+                Dim sValue As String = oField.Text
+                oField.Text = "."
+                oForm.cmbUnits.SelectedIndex = 1 - oForm.cmbUnits.SelectedIndex
+                Assert.Equal({"Insert a positive numeric value"}, DialogsClosed(Sub() oForm.btnOk.PerformClick()))
+                oField.Text = sValue
+            Next
+            oForm.cmbUnits.SelectedIndex = UnitsEnum.SI
+            oForm.txtLatitude.Text = "45" : oForm.txtLongitude.Text = "9" : oForm.txtTimeZone.Text = ""
+            Assert.Equal({"Insert a valid numeric value for time zone."}, DialogsClosed(Sub() oForm.btnOk.PerformClick()))
+            oForm.txtTimeZone.Text = "1" : oForm.txtDistance.Text = ""
+            oForm.optUnderFlameCentre.Checked = True
+            Assert.Empty(DialogsClosed(Sub() oForm.btnOk.PerformClick()))
+        End Using
+        Assert.True(Options.bDesignCriteriaVertical)
+        Assert.Equal(45.7F, Options.rAllowableRadiationDistance)
+        Assert.Equal(1.0F, Options.rTimeZone)
+    End Sub
+
+    ''' <summary>
+    ''' With negatives allowed (latitude, longitude, time zone) the key filter takes one minus sign
+    ''' and no other sign or space.
+    ''' </summary>
+    <Fact>
+    Public Sub KeyFilterWithNegativesTakesOnlyTheMinusSign()
+        Using oBox As New TextBox
+            For Each c As Char In " +/--"
+                Dim iCode As Short = CShort(AscW(c))
+                AccettaSoloNumeri(iCode, oBox, True, True, False)
+                If iCode <> 0 Then oBox.Text &= ChrW(iCode)
+            Next
+            Assert.Equal("-", oBox.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The web site check releases each reply, so more checks than a host's connection limit all
+    ''' answer. A local listener answers a bounded number of requests.
+    ''' </summary>
+    <Fact>
+    Public Sub WebSiteChecksReleaseTheirConnections()
+        Dim iChecks As Integer = Net.ServicePointManager.DefaultConnectionLimit + 1
+        Dim oPort As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oPort.Start()
+        Dim sUrl As String = "http://127.0.0.1:" & CType(oPort.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        oPort.Stop()
+        Using oListener As New Net.HttpListener
+            oListener.Prefixes.Add(sUrl)
+            oListener.Start()
+            Dim oServer As New Threading.Thread(Sub()
+                                                    Try
+                                                        For i As Integer = 1 To iChecks
+                                                            Dim oReply As Net.HttpListenerResponse = oListener.GetContext().Response
+                                                            oReply.OutputStream.Write(New Byte(99) {}, 0, 100)
+                                                            oReply.Close()
+                                                        Next
+                                                    Catch ex As Exception
+                                                        ' The listener closed at the end of the test with requests still awaited.
+                                                    End Try
+                                                End Sub) With {.IsBackground = True}
+            oServer.Start()
+            For i As Integer = 1 To iChecks
+                Assert.True(WebSiteIsAvailable(sUrl))
+            Next
+        End Using
     End Sub
 
 End Class
