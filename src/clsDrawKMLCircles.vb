@@ -231,7 +231,7 @@ Friend Class clsDrawKMLCircles
 
         ' Title must be set before Draw, because an unset title is Nothing and .Trim throws on it.
         If m_Title.Trim <> String.Empty Then
-            PrintLine(lFn, "<name>" & m_Title & "</name>")
+            PrintLine(lFn, "<name>" & Security.SecurityElement.Escape(m_Title) & "</name>")
         End If
 
 
@@ -287,7 +287,7 @@ Friend Class clsDrawKMLCircles
             UTMtoGeog(mUTM, lUTM, m_UTMZone, m_SouthernHemisphere, lLon, lLat)
             ' KML coordinates are longitude, latitude, altitude. Altitude is fixed at 0, so the
             ' rings lie on the ground.
-            sCoordinates = sCoordinates & lLon.ToString & "," & lLat.ToString & "," & 0.ToString & " "
+            sCoordinates = sCoordinates & lLon.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lLat.ToString(Globalization.CultureInfo.InvariantCulture) & "," & 0.ToString & " "
         Next i
 
         ' Must match the style id written for the same index in WriteStyles.
@@ -296,7 +296,7 @@ Friend Class clsDrawKMLCircles
 
         PrintLine(iFn, "  <!-- Begin Calms -->")
         PrintLine(iFn, "  <Placemark>")
-        PrintLine(iFn, "    <name>" & m_LegendCaptions(iD) & "</name>")
+        PrintLine(iFn, "    <name>" & Security.SecurityElement.Escape(m_LegendCaptions(iD)) & "</name>")
         PrintLine(iFn, "    <styleUrl>#" & sLevelName & "</styleUrl>")
         PrintLine(iFn, "    <Polygon>")
         PrintLine(iFn, "      <outerBoundaryIs>")
@@ -317,12 +317,12 @@ Friend Class clsDrawKMLCircles
         PrintLine(iFn, "  <!-- Begin Positioning and View -->")
         PrintLine(iFn, "  <LookAt>")
 
-        PrintLine(iFn, "    <longitude>" & m_CentreLL.X.ToString & "</longitude>")
-        PrintLine(iFn, "    <latitude>" & m_CentreLL.Y.ToString & "</latitude>")
-        PrintLine(iFn, "    <altitude>" & m_Altitude.ToString & "</altitude>")
-        PrintLine(iFn, "    <range>" & m_Range.ToString & "</range>")
-        PrintLine(iFn, "    <tilt>" & m_Tilt.ToString & "</tilt>")
-        PrintLine(iFn, "    <heading>" & m_Heading.ToString & "</heading>")
+        PrintLine(iFn, "    <longitude>" & m_CentreLL.X.ToString(Globalization.CultureInfo.InvariantCulture) & "</longitude>")
+        PrintLine(iFn, "    <latitude>" & m_CentreLL.Y.ToString(Globalization.CultureInfo.InvariantCulture) & "</latitude>")
+        PrintLine(iFn, "    <altitude>" & m_Altitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</altitude>")
+        PrintLine(iFn, "    <range>" & m_Range.ToString(Globalization.CultureInfo.InvariantCulture) & "</range>")
+        PrintLine(iFn, "    <tilt>" & m_Tilt.ToString(Globalization.CultureInfo.InvariantCulture) & "</tilt>")
+        PrintLine(iFn, "    <heading>" & m_Heading.ToString(Globalization.CultureInfo.InvariantCulture) & "</heading>")
 
         PrintLine(iFn, "  </LookAt>")
         PrintLine(iFn, "  <!-- End Positioning and View -->")
@@ -359,7 +359,7 @@ Friend Class clsDrawKMLCircles
             If m_Outline Then
                 PrintLine(iFn, "    <LineStyle>")
                 PrintLine(iFn, "      <color>" & sLineColor & "</color>")
-                PrintLine(iFn, "      <width>" & m_Widths(iLevel).ToString & "</width>")
+                PrintLine(iFn, "      <width>" & m_Widths(iLevel).ToString(Globalization.CultureInfo.InvariantCulture) & "</width>")
                 'values up to 99999.9 are allowed (integer number followed by decimal point and tenth value)
                 PrintLine(iFn, "    </LineStyle>")
             End If
@@ -408,15 +408,15 @@ Friend Class clsDrawKMLCircles
         PrintLine(iFn, "    <description>Plot legend</description>")
         PrintLine(iFn, "    <Icon>")
 
-        PrintLine(iFn, "      <href>" & m_sLegendURL & "</href>")
+        PrintLine(iFn, "      <href>" & Security.SecurityElement.Escape(m_sLegendURL) & "</href>")
 
         PrintLine(iFn, "    </Icon>")
 
         ' Fractions run from 0 at the left or bottom to 1 at the right or top. overlayXY picks a
         ' point on the image and screenXY says where on screen it is pinned; for example, (0,1)
         ' and (0,1) put the image's top-left at the screen's top-left.
-        PrintLine(iFn, "    <overlayXY x='" & m_rXOverlay.ToString & "' y='" & m_rYOverlay.ToString & "' xunits='fraction' yunits='fraction'/>")
-        PrintLine(iFn, "    <screenXY x='" & m_rXScreen.ToString & "' y='" & m_rYScreen.ToString & "' xunits='fraction' yunits='fraction'/>")
+        PrintLine(iFn, "    <overlayXY x='" & m_rXOverlay.ToString(Globalization.CultureInfo.InvariantCulture) & "' y='" & m_rYOverlay.ToString(Globalization.CultureInfo.InvariantCulture) & "' xunits='fraction' yunits='fraction'/>")
+        PrintLine(iFn, "    <screenXY x='" & m_rXScreen.ToString(Globalization.CultureInfo.InvariantCulture) & "' y='" & m_rYScreen.ToString(Globalization.CultureInfo.InvariantCulture) & "' xunits='fraction' yunits='fraction'/>")
         PrintLine(iFn, "    <rotation>0</rotation>")
         ' A size of 0 keeps the image at its own pixel dimensions.
         PrintLine(iFn, "    <size x='0' y='0' xunits='pixels' yunits='pixels'/>")
@@ -433,20 +433,20 @@ Friend Class clsDrawKMLCircles
         rY = sRand.NextDouble
 
         PrintLine(iFn, "  <!-- Begin Screen Overlay -->")
-        PrintLine(iFn, "  <ScreenOverlay id='idLegend'>")
-        PrintLine(iFn, "    <name>Legend</name>")
+        PrintLine(iFn, "  <ScreenOverlay id='idLogo'>")
+        PrintLine(iFn, "    <name>Logo</name>")
         PrintLine(iFn, "    <description>Plot legend</description>")
         PrintLine(iFn, "    <Icon>")
 
-        PrintLine(iFn, "      <href>" & m_sLogoURL & "</href>")
+        PrintLine(iFn, "      <href>" & Security.SecurityElement.Escape(m_sLogoURL) & "</href>")
 
         PrintLine(iFn, "    </Icon>")
 
         ' The same fraction is used for the image anchor and the screen point, so the whole logo
         ' stays on screen wherever it lands. Random is time-seeded, so the position changes from
         ' one file to the next.
-        PrintLine(iFn, "    <overlayXY x='" & rX.ToString & "' y='" & rY.ToString & "' xunits='fraction' yunits='fraction'/>")
-        PrintLine(iFn, "    <screenXY x='" & rX.ToString & "' y='" & rY.ToString & "' xunits='fraction' yunits='fraction'/>")
+        PrintLine(iFn, "    <overlayXY x='" & rX.ToString(Globalization.CultureInfo.InvariantCulture) & "' y='" & rY.ToString(Globalization.CultureInfo.InvariantCulture) & "' xunits='fraction' yunits='fraction'/>")
+        PrintLine(iFn, "    <screenXY x='" & rX.ToString(Globalization.CultureInfo.InvariantCulture) & "' y='" & rY.ToString(Globalization.CultureInfo.InvariantCulture) & "' xunits='fraction' yunits='fraction'/>")
         PrintLine(iFn, "    <rotation>0</rotation>")
         PrintLine(iFn, "    <size x='0' y='0' xunits='pixels' yunits='pixels'/>")
 

@@ -201,7 +201,7 @@ Friend Class clsDrawStackKML
       PrintLine(xy, "<open>1</open>")
       ' Title must be assigned before Draw, because calling Trim on Nothing throws. The URL checks
       ' use the Trim function, which accepts Nothing.
-      If m_Title.Trim() <> String.Empty Then PrintLine(xy, "<name>" & m_Title & "</name>")
+      If m_Title.Trim() <> String.Empty Then PrintLine(xy, "<name>" & Security.SecurityElement.Escape(m_Title) & "</name>")
       PrintLine(xy, "<description>FLARES http://www.flaresmodel.example</description>")
 
       if Trim(m_sLogoURL)<>String.Empty Then
@@ -252,7 +252,7 @@ Friend Class clsDrawStackKML
          yc = m_CentreUTM.Y - CallRadius * Math.Sin(theta)
 
          UTMtoGeog(xc, yc, m_UTMZone, m_SouthernHemisphere, lon, lat)
-         sCoords = sCoords & lon.ToString & "," & lat.ToString & "," & m_StackHeight.ToString & " "
+         sCoords = sCoords & lon.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lat.ToString(Globalization.CultureInfo.InvariantCulture) & "," & m_StackHeight.ToString(Globalization.CultureInfo.InvariantCulture) & " "
 
       Next
 
@@ -288,12 +288,12 @@ Friend Class clsDrawStackKML
       PrintLine(iFn, "  <LookAt>")
       ' The camera centres on the longitude/latitude computed in Draw, so WriteLookAt must run
       ' after that conversion.
-      PrintLine(iFn, "    <longitude>" & m_CentreLL.X.ToString() & "</longitude>")
-      PrintLine(iFn, "    <latitude>" & m_CentreLL.Y.ToString() & "</latitude>")
-      PrintLine(iFn, "    <altitude>" & m_Altitude.ToString() & "</altitude>")
-      PrintLine(iFn, "    <range>" & m_Range.ToString() & "</range>")
-      PrintLine(iFn, "    <tilt>" & m_Tilt.ToString() & "</tilt>")
-      PrintLine(iFn, "    <heading>" & m_Heading.ToString() & "</heading>")
+      PrintLine(iFn, "    <longitude>" & m_CentreLL.X.ToString(Globalization.CultureInfo.InvariantCulture) & "</longitude>")
+      PrintLine(iFn, "    <latitude>" & m_CentreLL.Y.ToString(Globalization.CultureInfo.InvariantCulture) & "</latitude>")
+      PrintLine(iFn, "    <altitude>" & m_Altitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</altitude>")
+      PrintLine(iFn, "    <range>" & m_Range.ToString(Globalization.CultureInfo.InvariantCulture) & "</range>")
+      PrintLine(iFn, "    <tilt>" & m_Tilt.ToString(Globalization.CultureInfo.InvariantCulture) & "</tilt>")
+      PrintLine(iFn, "    <heading>" & m_Heading.ToString(Globalization.CultureInfo.InvariantCulture) & "</heading>")
       PrintLine(iFn, "  </LookAt>")
       PrintLine(iFn, "  <!-- End Positioning and View -->")
 
@@ -326,7 +326,7 @@ Friend Class clsDrawStackKML
       If m_Outline Then
          PrintLine(iFn, "    <LineStyle>")
          PrintLine(iFn, "      <color>" & sColour & "</color>")
-         PrintLine(iFn, "      <width>" & m_Width.ToString() & "</width>")
+         PrintLine(iFn, "      <width>" & m_Width.ToString(Globalization.CultureInfo.InvariantCulture) & "</width>")
          PrintLine(iFn, "    </LineStyle>")
       End If
 
@@ -372,10 +372,10 @@ Friend Class clsDrawStackKML
       PrintLine(iFn, "    <description>Plot legend</description>")
 
       PrintLine(iFn, "    <Icon>")
-      PrintLine(iFn, "      <href>" & m_sLegendURL & "</href>")
+      PrintLine(iFn, "      <href>" & Security.SecurityElement.Escape(m_sLegendURL) & "</href>")
       PrintLine(iFn, "    </Icon>")
-      PrintLine(iFn, "    <overlayXY x='" & m_rXOverlay.ToString() & "' y='" & m_rYOverlay.ToString() & "' xunits='fraction' yunits='fraction'/>")
-      PrintLine(iFn, "    <screenXY x='" & m_rXScreen.ToString() & "' y='" & m_rYScreen.ToString() & "' xunits='fraction' yunits='fraction'/>")
+      PrintLine(iFn, "    <overlayXY x='" & m_rXOverlay.ToString(Globalization.CultureInfo.InvariantCulture) & "' y='" & m_rYOverlay.ToString(Globalization.CultureInfo.InvariantCulture) & "' xunits='fraction' yunits='fraction'/>")
+      PrintLine(iFn, "    <screenXY x='" & m_rXScreen.ToString(Globalization.CultureInfo.InvariantCulture) & "' y='" & m_rYScreen.ToString(Globalization.CultureInfo.InvariantCulture) & "' xunits='fraction' yunits='fraction'/>")
       PrintLine(iFn, "    <rotation>0</rotation>")
       ' A size of zero shows the image at its own pixel size.
       PrintLine(iFn, "    <size x='0' y='0' xunits='pixels' yunits='pixels'/>")
@@ -395,15 +395,15 @@ Friend Class clsDrawStackKML
 
       PrintLine(iFn, "  <!-- Begin Screen Overlay -->")
 
-      PrintLine(iFn, "  <ScreenOverlay id='idLegend'>")
-      PrintLine(iFn, "    <name>Legend</name>")
+      PrintLine(iFn, "  <ScreenOverlay id='idLogo'>")
+      PrintLine(iFn, "    <name>Logo</name>")
       PrintLine(iFn, "    <description>Plot legend</description>")
 
       PrintLine(iFn, "    <Icon>")
-      PrintLine(iFn, "      <href>" & m_sLogoURL & "</href>")
+      PrintLine(iFn, "      <href>" & Security.SecurityElement.Escape(m_sLogoURL) & "</href>")
       PrintLine(iFn, "    </Icon>")
-      PrintLine(iFn, "    <overlayXY x='" & r1.ToString & "' y='" & r2.ToString & "' xunits='fraction' yunits='fraction'/>")
-      PrintLine(iFn, "    <screenXY x='" & r1.ToString & "' y='" & r2.ToString & "' xunits='fraction' yunits='fraction'/>")
+      PrintLine(iFn, "    <overlayXY x='" & r1.ToString(Globalization.CultureInfo.InvariantCulture) & "' y='" & r2.ToString(Globalization.CultureInfo.InvariantCulture) & "' xunits='fraction' yunits='fraction'/>")
+      PrintLine(iFn, "    <screenXY x='" & r1.ToString(Globalization.CultureInfo.InvariantCulture) & "' y='" & r2.ToString(Globalization.CultureInfo.InvariantCulture) & "' xunits='fraction' yunits='fraction'/>")
       PrintLine(iFn, "    <rotation>0</rotation>")
       PrintLine(iFn, "    <size x='0' y='0' xunits='pixels' yunits='pixels'/>")
       PrintLine(iFn, "  </ScreenOverlay>")

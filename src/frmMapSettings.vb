@@ -468,6 +468,14 @@ Public Class frmMapSettings
         bCheckInput = False
         bGreaterMax = False
 
+        ' A level cell edited in the list (LabelEdit) must still hold a number.
+        For i = 0 To Me.iLevelsIn - 1
+            If Not IsNumeric(Me.lstViewLevels.Items(i).SubItems(0).Text) Then
+                MessageBox.Show("Insert a numeric value for the level.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Function
+            End If
+        Next
+
         If Me.iLevelsIn = 0 Then
             MessageBox.Show("Specify at least one level", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Function
@@ -628,6 +636,7 @@ Public Class frmMapSettings
                 yy = CInt(y0 - rRadius)
                 rc = New System.Drawing.Rectangle(xx, yy, 2 * rRadius, 2 * rRadius)
                 ig.DrawEllipse(pen, rc)
+                pen.Dispose()
                 rc = Nothing
 
                 If Levels(i).ShowLabel Then
@@ -651,6 +660,8 @@ Public Class frmMapSettings
                     brush = New System.Drawing.SolidBrush(Color.FromArgb(Levels(i).Label.cColor.R, Levels(i).Label.cColor.G, Levels(i).Label.cColor.B))
                     ig.DrawString(sLabel, font, brush, xx1, yy1)
 
+                    font.Dispose()
+                    brush.Dispose()
                     font = Nothing
                     brush = Nothing
 
@@ -660,6 +671,7 @@ Public Class frmMapSettings
 
             pic.Invalidate()
 
+            ig.Dispose()
             ig = Nothing
 
         Catch exc As Exception
@@ -810,7 +822,8 @@ Public Class frmMapSettings
                 ' SI metres to map feet: 100 m becomes 328.1 ft.
                 rConvFact = 3.281
             ElseIf BaseMap.Units = MapUnits.Yards Then
-                rConvFact = 3
+                ' SI metres to map yards, by way of feet: 100 m becomes 109.4 yd.
+                rConvFact = CSng(3.281 / 3)
             End If
         ElseIf Options.Units = UnitsEnum.USC Then
             If bKML Then

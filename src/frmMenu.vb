@@ -439,6 +439,10 @@ Friend Class frmMenu
         End If
         If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             BaseMap.sFile = OpenFileDialog1.FileName
+            ' The previous map's scale does not hold for the chosen one, which brings its own world
+            ' file or is georeferenced anew.
+            BaseMap.dScale = 0
+            BaseMap.bGeoreferenced = False
         End If
         OpenFileDialog1 = Nothing
 
@@ -465,9 +469,11 @@ Friend Class frmMenu
                 Exit Sub
             End If
 
-            ' A Bitmap built from a file keeps that file open while the bitmap is alive.
+            ' A Bitmap built from a file keeps that file open while the bitmap is alive, so the
+            ' one shown before is disposed.
             Dim bitmap As New System.Drawing.Bitmap(BaseMap.sFile)
 
+            If picBaseMap.Image IsNot Nothing Then picBaseMap.Image.Dispose()
             picBaseMap.Image = bitmap
 
             picBaseMap.SizeMode = PictureBoxSizeMode.AutoSize
@@ -527,6 +533,9 @@ Friend Class frmMenu
                     grfx.DrawImage(wm, iniX + i * stepX, iniY + k * stepY)
                 Next
             Next
+            grfx.Dispose()
+            wm.Dispose()
+            im.Dispose()
         Catch ex As Exception
         End Try
 
@@ -639,6 +648,8 @@ Friend Class frmMenu
             lblScale.Visible = True
 
         Catch ex As Exception
+            ' A short or unreadable world file leaves the reading above before its FileClose.
+            FileClose(iFileNo)
             Dim sError As String = "Error reading world file " & sFileWorld
             IssueErrorMessage(sError)
             Exit Sub
@@ -866,6 +877,8 @@ Friend Class frmMenu
             Dim g As Graphics = e.Graphics
             g.FillEllipse(b, rect)
             g.DrawEllipse(p, rect)
+            b.Dispose()
+            p.Dispose()
         Next
     End Sub
 
@@ -879,6 +892,7 @@ Friend Class frmMenu
             If m_Markers.Count > 0 Then
                 m_Markers.Clear()
             End If
+            If picBaseMap.Image IsNot Nothing Then picBaseMap.Image.Dispose()
             picBaseMap.Image = Nothing
 
             Dim bitmap As New System.Drawing.Bitmap(BaseMap.sFile)
@@ -921,6 +935,9 @@ Friend Class frmMenu
                     grfx.DrawImage(wm, iniX + i * stepX, iniY + k * stepY)
                 Next
             Next
+            grfx.Dispose()
+            wm.Dispose()
+            im.Dispose()
         Catch ex As Exception
         End Try
 

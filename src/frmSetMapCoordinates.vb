@@ -115,6 +115,10 @@ Public Class frmSetMapCoordinates
 
             MessageBox.Show("Specify the coordinates of the final point in pixels by clicking over the map", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
+        ElseIf txtXi_Pix.Text.Trim = txtXf_Pix.Text.Trim And txtYi_Pix.Text.Trim = txtYf_Pix.Text.Trim Then
+
+            MessageBox.Show("Specify two different points in pixels by clicking over the map", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+
         ElseIf Not IsNumeric(txtXi_Units.Text) Then
 
             txtIssueError(txtXi_Units, "Specify a numerical value for the X coordinate of the initial point")
@@ -178,8 +182,8 @@ Public Class frmSetMapCoordinates
         Dim dUnitsDistance As Double = Math.Sqrt(Cx * Cx + Cy * Cy)
 
         ' For example, pixels (100,100) to (400,500) are 500 apart and units (0,0) to (1500,2000)
-        ' are 2500 apart, giving 5 units per pixel. If both pixel points coincide, the divisor is
-        ' 0 and dScale becomes Infinity, or NaN if the unit points coincide too.
+        ' are 2500 apart, giving 5 units per pixel. bCheckInput refuses two coinciding pixel
+        ' points, which would give a divisor of 0.
         BaseMap.dScale = dUnitsDistance / dPixelsDistance
 
         BaseMap.Units = CType(cmbMapUnits.SelectedIndex, Flares.MapUnits)

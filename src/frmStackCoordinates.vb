@@ -96,14 +96,12 @@ Public Class frmStackCoordinates
 
         If BaseMap.StackMarker.bShow Then
             With frmMenu
-                ' A marker is added only when the list is empty; an existing rectangle keeps its
-                ' old position and size.
-                If .m_Markers.Count = 0 Then
-                    ' Centres a size-by-size square on the stack pixel; with X 100 and size 5, 5 \
-                    ' 2 = 2, so the square spans 98 to 102.
-                    .m_Markers.Add(New Rectangle(BaseMap.PointStackPixels.X - (BaseMap.StackMarker.iSize \ 2), BaseMap.PointStackPixels.Y - (BaseMap.StackMarker.iSize \ 2), BaseMap.StackMarker.iSize, BaseMap.StackMarker.iSize))
-                    .picBaseMap.Invalidate()
-                End If
+                ' An existing rectangle is replaced, so the marker takes the new position and size.
+                .m_Markers.Clear()
+                ' Centres a size-by-size square on the stack pixel; with X 100 and size 5, 5 \
+                ' 2 = 2, so the square spans 98 to 102.
+                .m_Markers.Add(New Rectangle(BaseMap.PointStackPixels.X - (BaseMap.StackMarker.iSize \ 2), BaseMap.PointStackPixels.Y - (BaseMap.StackMarker.iSize \ 2), BaseMap.StackMarker.iSize, BaseMap.StackMarker.iSize))
+                .picBaseMap.Invalidate()
             End With
         End If
 

@@ -29,6 +29,25 @@ Public Class MapTests
         Return rings
     End Function
 
+    Private Shared Function Inner(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Inner(k)))
+    End Function
+
+    ''' <summary>Loads a base map from frmMenu, typing its path into the open dialog.</summary>
+    Private Shared Sub LoadMap(ByVal sFile As String)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "DialogForm")
+                                   If d Is Nothing Then Exit Sub
+                                   t.Stop()
+                                   Inner(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                                   Inner(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                               End Sub
+            t.Start()
+            CallPrivate(Forms.frmMenu, "LoadBaseMap")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub WorldFileGeoreferencesTheMap()
         StartBehindLicence()
@@ -54,6 +73,26 @@ Public Class MapTests
         Assert.Equal({"Error reading world file: rotation is not allowed."}, DialogsClosed(Sub() CallPrivate(Forms.frmMenu, "ShowImageMap")))
         Assert.False(BaseMap.bGeoreferenced)
         Assert.Equal(0.0, BaseMap.dScale)
+    End Sub
+
+    <Fact>
+    Public Sub ASecondMapIsPlacedByItsOwnWorldFile()
+        StartBehindLicence()
+        Dim sDir As String = NewFolder()
+        For Each sName As String In {"site", "second"}
+            Using bmp As New Drawing.Bitmap(200, 100)
+                bmp.Save(Path.Combine(sDir, sName & ".png"), Drawing.Imaging.ImageFormat.Png)
+            End Using
+        Next
+        File.WriteAllLines(Path.Combine(sDir, "site.pgw"), {"2", "0", "0", "-2", "500000", "4500000"})
+        File.WriteAllLines(Path.Combine(sDir, "second.pgw"), {"5", "0", "0", "-5", "600000", "4802000"})
+        LoadMap(Path.Combine(sDir, "site.png"))
+        Assert.Equal(2.0, BaseMap.dScale)
+        LoadMap(Path.Combine(sDir, "second.png"))
+        Assert.Equal(Path.Combine(sDir, "second.png"), BaseMap.sFile)
+        Assert.Equal(5.0, BaseMap.dScale)
+        Assert.Equal(New Drawing.Point(600000, 4801500), BaseMap.PointIniUnits)
+        Assert.Equal(New Drawing.Point(601000, 4802000), BaseMap.PointFinUnits)
     End Sub
 
     <Fact>
@@ -84,6 +123,14 @@ Public Class MapTests
         End With
         Assert.Equal(New Drawing.Point(50, 60), BaseMap.PointStackPixels)
         Assert.Equal(New Drawing.Point(1250, 2200), BaseMap.PointStackUnits)
+
+        ' Opened again, a new marker size is kept on OK and the marker redrawn with it.
+        With Forms.frmStackCoordinates
+            .Show()
+            .cmbMarkerSize.SelectedItem = 9
+            .btnOk.PerformClick()
+        End With
+        Assert.Equal(New Drawing.Rectangle(46, 56, 9, 9), Forms.frmMenu.m_Markers.Single())
     End Sub
 
     ''' <summary>
@@ -145,6 +192,22 @@ Public Class MapTests
         Assert.Equal(New Drawing.Text.InstalledFontCollection().Families.Length, Forms.frmMapSettings.cmbFontFamily.Items.Count)
     End Sub
 
+    <Fact>
+    Public Sub ALevelEditedInTheListToTextIsRefused()
+        StartBehindLicence()
+        bShowThermalRadiationMap = False
+        bShowNoiseLevelMap = True
+        AcousticImpact = New AcousticImpact_str With {.iStepsNumber = 1, .rNoise = {100, 90}}
+        NoiseLevels = {New Level_str With {.Value = 70}, New Level_str With {.Value = 80}}
+        iNoiseLevels = 2
+        Using frm As New frmMapSettings
+            frm.Show()
+            frm.txtLabelsDirection.Text = "0"
+            frm.lstViewLevels.Items(1).Text = "eighty"
+            Assert.Equal({"Insert a numeric value for the level."}, DialogsClosed(Sub() frm.btnExport.PerformClick()))
+        End Using
+    End Sub
+
     ''' <summary>
     ''' A 600 MW flare radiating 0.3 of it from 30 m above the receivers, with transmissivity from
     ''' 50 % relative humidity: the ranges to 1.6, 3.2 and 6.3 kW/m2 are 83.2, 59.5 and 42.8 m, so
@@ -171,6 +234,10 @@ Public Class MapTests
                 CallPrivate(frm, "AssignLevels")
                 CallPrivate(frm, "FindDistancesThermalRadiation", True, False)
                 Assert.Equal({78, 51, 31}, GetType(frmMapSettings).GetField("rRadii", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm))
+                ' On a base map in yards
+                BaseMap.Units = MapUnits.Yards
+                CallPrivate(frm, "FindDistancesThermalRadiation", False, False)
+                Assert.Equal({85, 56, 33}, GetType(frmMapSettings).GetField("rRadii", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm))
             End Using
         Next
     End Sub
@@ -200,6 +267,43 @@ Public Class MapTests
             For Each ring As Double()() In rings
                 Assert.All(ring, Sub(p) Assert.InRange(p(1), -34.0, -33.8))
                 Assert.All(ring, Sub(p) Assert.InRange(p(0), 151.1, 151.3))
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The same circles and stack written under a culture with a decimal comma, into a folder
+    ''' whose name holds an ampersand: both files are well-formed XML with their points in place.
+    ''' </summary>
+    <Fact>
+    Public Sub KMLIsReadableUnderADecimalCommaCulture()
+        StartBehindLicence()
+        Dim sDir As String = Path.Combine(NewFolder(), "R&D")
+        Directory.CreateDirectory(sDir)
+        Sizing.rDiameter = 2
+        Sizing.rHeight = 30
+        KMLStackExport = New KMLExport_str With {.sFile = Path.Combine(sDir, "stack.kml"), .pCentre = New Drawing.PointF(151.2F, -33.9F), .bCentreLonLat = True, .iUTMZone = -1}
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Try
+            WriteNoiseKML(New KMLExport_str With {.sFile = Path.Combine(sDir, "noise.kml"), .pCentre = KMLStackExport.pCentre, .bCentreLonLat = True, .iUTMZone = -1})
+            Using frm As New frmExportStack
+                frm.Show()
+                Dim bCreated As Boolean
+                frm.WriteStackKML(bCreated)
+                Assert.True(bCreated)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        End Try
+        For Each sFile As String In {Path.Combine(sDir, "noise.kml"), KMLStackExport.sFile}
+            Dim doc As New Xml.XmlDocument
+            doc.Load(sFile)
+            Assert.InRange(Double.Parse(doc.GetElementsByTagName("longitude")(0).InnerText, Globalization.CultureInfo.InvariantCulture), 151.1, 151.3)
+            Assert.InRange(Double.Parse(doc.GetElementsByTagName("latitude")(0).InnerText, Globalization.CultureInfo.InvariantCulture), -34.0, -33.8)
+            For Each ring As Double()() In KMLRings(sFile)
+                Assert.All(ring, Sub(p) Assert.Equal(3, p.Length))
+                Assert.All(ring, Sub(p) Assert.InRange(p(0), 151.1, 151.3))
+                Assert.All(ring, Sub(p) Assert.InRange(p(1), -34.0, -33.8))
             Next
         Next
     End Sub
