@@ -33,19 +33,34 @@ Public Class MapTests
         Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Inner(k)))
     End Function
 
-    ''' <summary>Loads a base map from frmMenu, typing its path into the open dialog.</summary>
+    ''' <summary>
+    ''' Loads a base map from frmMenu, typing its path into the open dialog. Under Mono the dialog
+    ''' lists its folder and draws image thumbnails on other threads, which fail or deadlock if it
+    ''' closes first; so it starts in the folder above the map's, which holds no image, and the path
+    ''' is typed once the map's folder is listed. After 10 s the dialog is closed and the test fails.
+    ''' </summary>
     Private Shared Sub LoadMap(ByVal sFile As String)
+        Dim sFolder As String = Path.GetDirectoryName(sFile)
+        Options.sTemporaryFilesFolder = Path.GetDirectoryName(sFolder) & Path.DirectorySeparatorChar
+        Dim iTicks As Integer
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
                                    Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "DialogForm")
                                    If d Is Nothing Then Exit Sub
-                                   t.Stop()
-                                   Inner(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
-                                   Inner(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                   iTicks += 1
+                                   If iTicks > 100 Then
+                                       t.Stop()
+                                       d.Close()
+                                   ElseIf Inner(d).OfType(Of ListView).Any(Function(l) l.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = Path.GetFileName(sFolder))) Then
+                                       t.Stop()
+                                       Inner(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                                       Inner(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                   End If
                                End Sub
             t.Start()
             CallPrivate(Forms.frmMenu, "LoadBaseMap")
         End Using
+        Assert.True(iTicks <= 100, "The open dialog did not list " & sFolder)
     End Sub
 
     <Fact>
@@ -78,7 +93,8 @@ Public Class MapTests
     <Fact>
     Public Sub ASecondMapIsPlacedByItsOwnWorldFile()
         StartBehindLicence()
-        Dim sDir As String = NewFolder()
+        Dim sDir As String = Path.Combine(NewFolder(), "maps")
+        Directory.CreateDirectory(sDir)
         For Each sName As String In {"site", "second"}
             Using bmp As New Drawing.Bitmap(200, 100)
                 bmp.Save(Path.Combine(sDir, sName & ".png"), Drawing.Imaging.ImageFormat.Png)
