@@ -188,8 +188,7 @@ Module modUtilities
         If Options.Units = UnitsEnum.SI Then
             s = sSIUnit
         ElseIf Options.Units = UnitsEnum.USC Then
-            Dim sN As String = UnitsCorrespondenceTable.Item(sSIUnit).ToString
-            s = sN
+            s = UnitsCorrespondenceTable.Item(sSIUnit).ToString
         End If
 
         Return s
