@@ -407,7 +407,7 @@ Module modDichiarazioni
         Dim rH2O, rO2 As Single
     End Structure
 
-    ' Effective stack parameters, TCEQ oand SCREEN3 model style
+    ' Effective stack parameters, TCEQ and SCREEN3 model style
     Structure EffectiveStackParameters_str
         Dim rStackTemperature As Single
         Dim rStackVelocity As Single

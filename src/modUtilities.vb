@@ -247,7 +247,7 @@ Module modUtilities
             Return False
         End If
 
-        ' Not let us try to convert into an integer
+        ' Now let us try to convert into an integer
 
         Dim iv As Integer
         Try
