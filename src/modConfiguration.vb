@@ -1442,13 +1442,13 @@ Module modConfiguration
     ''' default becomes 0 in a numeric field and False in a Boolean one.
     ''' </summary>
     Public Function GetChildValue( _
-        ByVal parent_node As xml.XmlNode,
+        ByVal parent_node As Xml.XmlNode,
         ByVal child_name As String,
         ByVal Type As String,
         ByVal default_value As Object) As Object
         ' If we fail to find the expected node,
         ' return a default value.
-        Dim child_node As xml.XmlNode = Nothing
+        Dim child_node As Xml.XmlNode = Nothing
         GetChildValue = Nothing
 
         Try
