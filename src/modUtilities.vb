@@ -188,8 +188,7 @@ Module modUtilities
         If Options.Units = UnitsEnum.SI Then
             s = sSIUnit
         ElseIf Options.Units = UnitsEnum.USC Then
-            Dim sN As String = UnitsCorrespondenceTable.Item(sSIUnit).ToString
-            s = sN
+            s = UnitsCorrespondenceTable.Item(sSIUnit).ToString
         End If
 
         Return s
@@ -248,7 +247,7 @@ Module modUtilities
             Return False
         End If
 
-        ' Not let us try to convert into an integer
+        ' Now let us try to convert into an integer
 
         Dim iv As Integer
         Try
