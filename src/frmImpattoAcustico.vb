@@ -188,8 +188,8 @@ Friend Class frmImpattoAcustico
             txtIssueError(txtPassoCalcolo, "Invalid CALCULATION STEP value.")
         ElseIf Not IsNumeric(txtNPassi.Text) OrElse CType(txtNPassi.Text, Single) < 0 Then
             txtIssueError(txtNPassi, "Invalid NUMBER OF STEPS value.")
-        ElseIf CType(txtNPassi.Text, Integer) > 500 Then
-            txtIssueError(txtNPassi, "The MAXIMUM NUMBER OF STEPS is " & (500).ToString & ".")
+        ElseIf CType(txtNPassi.Text, Integer) > iMaxSteps Then
+            txtIssueError(txtNPassi, "The MAXIMUM NUMBER OF STEPS is " & iMaxSteps.ToString & ".")
         ElseIf Not IsNumeric(txtCalculationHeight.Text) OrElse CType(txtCalculationHeight.Text, Single) > 500 Then
             txtIssueError(txtCalculationHeight, "Invalid CALCULATION HEIGHT value.")
         ElseIf Not IsNumeric(txtPesoMolare.Text) OrElse CType(txtPesoMolare.Text, Single) < 0 Then

@@ -508,10 +508,10 @@ Friend Class frmImpattoTermico
                 txtIssueError(oText, sNonNeg)
                 txtNPassi = oText
 
-            ElseIf CInt(txtNPassi.Text) > 500 Then
+            ElseIf CInt(txtNPassi.Text) > iMaxSteps Then
 
                 oText = txtNPassi
-                sNonNeg = "The MAXIMUM NUMBER OF STEPS is " & (500).ToString & "."
+                sNonNeg = "The MAXIMUM NUMBER OF STEPS is " & iMaxSteps.ToString & "."
                 txtIssueError(oText, sNonNeg)
                 txtNPassi = oText
 
