@@ -210,9 +210,9 @@ Friend Class frmImpattoAcustico
         Dim iFileNumber As Integer
         Dim sLine As String
         Dim s As String
-        Dim sDate As Object
+        Dim oNow As Object
 
-        sDate = Now()
+        oNow = Now()
         Dim sYear As String
         sYear = CStr(Year(Now))
 
@@ -225,7 +225,7 @@ Friend Class frmImpattoAcustico
             PrintLine(iFileNumber, "             http://www.zalronia.com")
             PrintLine(iFileNumber, "----------------------------------------------------")
             PrintLine(iFileNumber, String.Empty)
-            PrintLine(iFileNumber, "File created on " & sDate)
+            PrintLine(iFileNumber, "File created on " & oNow)
             PrintLine(iFileNumber, String.Empty)
 
             PrintLine(iFileNumber, "-----------------------")

@@ -543,7 +543,7 @@ Friend Class frmImpattoTermico
         Dim iFreeFile As Integer
 
         Dim String1 As String
-        Dim sPostaz As Object = Now
+        Dim oNow As Object = Now
         Dim sYear As String = CStr(Year(Now))
         Dim sTestStr As String
         Dim i As Integer
@@ -560,7 +560,7 @@ Friend Class frmImpattoTermico
             PrintLine(iFreeFile, "             http://www.examplesoftware.example")
             PrintLine(iFreeFile, "----------------------------------------------------")
             PrintLine(iFreeFile, String.Empty)
-            PrintLine(iFreeFile, "File created on " & sPostaz)
+            PrintLine(iFreeFile, "File created on " & oNow)
             PrintLine(iFreeFile, String.Empty)
             PrintLine(iFreeFile, "-----------------------")
             PrintLine(iFreeFile, "SUMMARY OF INPUT VALUES")
