@@ -542,10 +542,10 @@ Friend Class frmImpattoTermico
 
         Dim iFreeFile As Integer
 
-        Dim String1 As String
+        Dim sLine As String
         Dim oNow As Object = Now
         Dim sYear As String = CStr(Year(Now))
-        Dim sTestStr As String
+        Dim sHeader As String
         Dim i As Integer
         Dim sVal As String
 
@@ -566,37 +566,37 @@ Friend Class frmImpattoTermico
             PrintLine(iFreeFile, "SUMMARY OF INPUT VALUES")
             PrintLine(iFreeFile, "-----------------------")
 
-            String1 = sPrepareLabel("Stack height: ", FlaresVariables.Height.ToString(), ThermalImpact.rStackHeight, "f2")
-            PrintLine(iFreeFile, String1)
+            sLine = sPrepareLabel("Stack height: ", FlaresVariables.Height.ToString(), ThermalImpact.rStackHeight, "f2")
+            PrintLine(iFreeFile, sLine)
             ' Stack diameter and the other Brzustowski-Sommer inputs are printed only for that
             ' method. For other methods they hold -1.
             If Options.CalculationMethod = MethodEnum.BrzustowskiSommer Then
-                String1 = sPrepareLabel("Stack diameter: ", FlaresVariables.Diameter.ToString(), ThermalImpact.rStackDiameter, "f2")
-                PrintLine(iFreeFile, String1)
+                sLine = sPrepareLabel("Stack diameter: ", FlaresVariables.Diameter.ToString(), ThermalImpact.rStackDiameter, "f2")
+                PrintLine(iFreeFile, sLine)
             End If
-            String1 = sPrepareLabel("Power liberated: ", FlaresVariables.Power.ToString(), ThermalImpact.rHeatReleased, "f2")
-            PrintLine(iFreeFile, String1)
+            sLine = sPrepareLabel("Power liberated: ", FlaresVariables.Power.ToString(), ThermalImpact.rHeatReleased, "f2")
+            PrintLine(iFreeFile, sLine)
             PrintLine(iFreeFile, "Fraction of heat radiated: " & ThermalImpact.rFractionRadiated.ToString)
-            String1 = sPrepareLabel("Flame length: ", FlaresVariables.Length.ToString(), ThermalImpact.rFlameLength, "f2")
-            PrintLine(iFreeFile, String1)
-            String1 = sPrepareLabel("Exit speed: ", FlaresVariables.Speed.ToString(), ThermalImpact.rExitSpeed, "f2")
-            PrintLine(iFreeFile, String1)
-            String1 = sPrepareLabel("Wind speed: ", FlaresVariables.Speed.ToString(), ThermalImpact.rWindSpeed, "f2")
-            PrintLine(iFreeFile, String1)
+            sLine = sPrepareLabel("Flame length: ", FlaresVariables.Length.ToString(), ThermalImpact.rFlameLength, "f2")
+            PrintLine(iFreeFile, sLine)
+            sLine = sPrepareLabel("Exit speed: ", FlaresVariables.Speed.ToString(), ThermalImpact.rExitSpeed, "f2")
+            PrintLine(iFreeFile, sLine)
+            sLine = sPrepareLabel("Wind speed: ", FlaresVariables.Speed.ToString(), ThermalImpact.rWindSpeed, "f2")
+            PrintLine(iFreeFile, sLine)
             ' A negative direction, such as the -999 stored when the map has no scale, is printed
             ' as not used.
             If ThermalImpact.rWindDirection >= 0 Then
-                String1 = sPrepareLabel("Wind direction: ", FlaresVariables.Direction.ToString(), ThermalImpact.rWindDirection, "f2")
-                PrintLine(iFreeFile, String1)
+                sLine = sPrepareLabel("Wind direction: ", FlaresVariables.Direction.ToString(), ThermalImpact.rWindDirection, "f2")
+                PrintLine(iFreeFile, sLine)
             Else
                 PrintLine(iFreeFile, "Wind direction: Not used")
             End If
             If Options.CalculationMethod = MethodEnum.BrzustowskiSommer Then
-                String1 = sPrepareLabel("Air temperature: ", FlaresVariables.Temperature.ToString(), ThermalImpact.rAirTemperature, "f2")
-                PrintLine(iFreeFile, String1)
+                sLine = sPrepareLabel("Air temperature: ", FlaresVariables.Temperature.ToString(), ThermalImpact.rAirTemperature, "f2")
+                PrintLine(iFreeFile, sLine)
                 PrintLine(iFreeFile, "Lower explosive limit: " & ThermalImpact.rExplosiveLimit.ToString)
-                String1 = sPrepareLabel("Flowing temperature: ", FlaresVariables.Temperature.ToString(), ThermalImpact.rTemperature, "f2")
-                PrintLine(iFreeFile, String1)
+                sLine = sPrepareLabel("Flowing temperature: ", FlaresVariables.Temperature.ToString(), ThermalImpact.rTemperature, "f2")
+                PrintLine(iFreeFile, sLine)
                 PrintLine(iFreeFile, "Relative molecular mass: " & ThermalImpact.rMolecularMass.ToString)
             End If
             If ThermalImpact.bConstantTransmissivity Then
@@ -604,34 +604,34 @@ Friend Class frmImpattoTermico
                 PrintLine(iFreeFile, "Transmissivity value: " & ThermalImpact.rTransmissivity.ToString)
             Else
                 PrintLine(iFreeFile, "Transmissivity calculated from relative humidity and distance")
-                String1 = sPrepareLabel("Relative humidity: ", FlaresVariables.RelativeHumidity.ToString(), ThermalImpact.rRelativeHumidity, "f1")
-                PrintLine(iFreeFile, String1)
+                sLine = sPrepareLabel("Relative humidity: ", FlaresVariables.RelativeHumidity.ToString(), ThermalImpact.rRelativeHumidity, "f1")
+                PrintLine(iFreeFile, sLine)
             End If
-            String1 = sPrepareLabel("Calculation height: ", FlaresVariables.Height.ToString(), ThermalImpact.rCalculationHeight, "f2")
-            PrintLine(iFreeFile, String1)
+            sLine = sPrepareLabel("Calculation height: ", FlaresVariables.Height.ToString(), ThermalImpact.rCalculationHeight, "f2")
+            PrintLine(iFreeFile, sLine)
             PrintLine(iFreeFile, String.Empty)
             PrintLine(iFreeFile, "---------------")
             PrintLine(iFreeFile, "RADIATION POINT")
             PrintLine(iFreeFile, "---------------")
-            String1 = sPrepareLabel("Horizontal distance of the radiant point from the stack: ", FlaresVariables.Distance.ToString(), ThermalImpact.rRadiantPointD, "f1")
-            PrintLine(iFreeFile, String1)
-            String1 = sPrepareLabel("Vertical distance of the radiant point above the calculation height: ", FlaresVariables.Distance.ToString(), ThermalImpact.rRadiantPointZ, "f1")
-            PrintLine(iFreeFile, String1)
+            sLine = sPrepareLabel("Horizontal distance of the radiant point from the stack: ", FlaresVariables.Distance.ToString(), ThermalImpact.rRadiantPointD, "f1")
+            PrintLine(iFreeFile, sLine)
+            sLine = sPrepareLabel("Vertical distance of the radiant point above the calculation height: ", FlaresVariables.Distance.ToString(), ThermalImpact.rRadiantPointZ, "f1")
+            PrintLine(iFreeFile, sLine)
             ' The map coordinates of the radiant point are written only when a wind direction was
             ' given.
             If ThermalImpact.rWindDirection >= 0 Then
-                String1 = sPrepareLabel("X coordinate of the radiant point: ", FlaresVariables.Distance.ToString(), ThermalImpact.rRadiantPointX, "f1")
-                PrintLine(iFreeFile, String1)
-                String1 = sPrepareLabel("Y coordinate of the radiant point: ", FlaresVariables.Distance.ToString(), ThermalImpact.rRadiantPointY, "f1")
-                PrintLine(iFreeFile, String1)
+                sLine = sPrepareLabel("X coordinate of the radiant point: ", FlaresVariables.Distance.ToString(), ThermalImpact.rRadiantPointX, "f1")
+                PrintLine(iFreeFile, sLine)
+                sLine = sPrepareLabel("Y coordinate of the radiant point: ", FlaresVariables.Distance.ToString(), ThermalImpact.rRadiantPointY, "f1")
+                PrintLine(iFreeFile, sLine)
             End If
             PrintLine(iFreeFile, String.Empty)
             PrintLine(iFreeFile, "------------------------")
             PrintLine(iFreeFile, "THERMAL RADIATION VALUES")
             PrintLine(iFreeFile, "------------------------")
-            sTestStr = "Distance (" & sGetUnits(FlaresVariables.Distance.ToString()) & ")"
-            sTestStr = sTestStr & Space(2) & "Radiation (" & sGetUnits(FlaresVariables.ThermalRadiation.ToString()) & ")"
-            PrintLine(iFreeFile, sTestStr)
+            sHeader = "Distance (" & sGetUnits(FlaresVariables.Distance.ToString()) & ")"
+            sHeader = sHeader & Space(2) & "Radiation (" & sGetUnits(FlaresVariables.ThermalRadiation.ToString()) & ")"
+            PrintLine(iFreeFile, sHeader)
 
             ' The loop includes both ends, so it writes iStepsNumber + 1 rows.
             For i = 0 To ThermalImpact.iStepsNumber
@@ -645,8 +645,8 @@ Friend Class frmImpattoTermico
 
         Catch Ex As Exception
 
-            String1 = "Error writing output file." & vbCrLf & Ex.Message
-            MessageBox.Show(String1, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            sLine = "Error writing output file." & vbCrLf & Ex.Message
+            MessageBox.Show(sLine, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
