@@ -8,7 +8,7 @@ Public Class frmImpactCharts
         AddHandler ZedGraphControl1.PointValueEvent, AddressOf MyPointValueEvent
     End Sub
 
-    Private Sub frmThermalImpactChart_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmImpactCharts_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Must run first, because it assigns myPane, which both plot methods use.
         CommonSettings()
@@ -214,7 +214,7 @@ Public Class frmImpactCharts
         End Try
 
     End Sub
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub frmImpactCharts_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         SetSize()
     End Sub
 
@@ -236,7 +236,7 @@ Public Class frmImpactCharts
     Private Sub ZedGraphControl1_ZoomEvent(ByVal control As ZedGraph.ZedGraphControl, ByVal oldState As ZedGraph.ZoomState, ByVal newState As ZedGraph.ZoomState) Handles ZedGraphControl1.ZoomEvent
     End Sub
 
-    Private Sub frmThermalImpactChart_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmImpactCharts_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Curves are cleared only when the user closes the window, not for other close reasons.
         If e.CloseReason = CloseReason.UserClosing Then
