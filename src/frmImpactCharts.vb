@@ -125,7 +125,7 @@ Public Class frmImpactCharts
             myPane.CurveList.Clear()
             sSerieLabel = "Thermal radiation"
 
-            'Show recepors line
+            'Show receptors line
             CurveItem1 = myPane.AddCurve(sSerieLabel, pointpList, Color.Red, ZedGraph.SymbolType.Circle)
             CurveItem1.Symbol.Fill = New ZedGraph.Fill(Color.Red)
             CurveItem1.Line.IsVisible = True
@@ -185,7 +185,7 @@ Public Class frmImpactCharts
             myPane.CurveList.Clear()
             sSerieLabel = "Noise level"
 
-            'Show recepors line
+            'Show receptors line
             CurveItem1 = myPane.AddCurve(sSerieLabel, pointpList, Color.Red, ZedGraph.SymbolType.Circle)
             CurveItem1.Symbol.Fill = New ZedGraph.Fill(Color.Red)
             CurveItem1.Line.IsVisible = True
