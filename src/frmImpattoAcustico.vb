@@ -188,8 +188,8 @@ Friend Class frmImpattoAcustico
             txtIssueError(txtPassoCalcolo, "Invalid CALCULATION STEP value.")
         ElseIf Not IsNumeric(txtNPassi.Text) OrElse CType(txtNPassi.Text, Single) < 0 Then
             txtIssueError(txtNPassi, "Invalid NUMBER OF STEPS value.")
-        ElseIf CType(txtNPassi.Text, Integer) > 500 Then
-            txtIssueError(txtNPassi, "The MAXIMUM NUMBER OF STEPS is " & (500).ToString & ".")
+        ElseIf CType(txtNPassi.Text, Integer) > iMaxSteps Then
+            txtIssueError(txtNPassi, "The MAXIMUM NUMBER OF STEPS is " & iMaxSteps.ToString & ".")
         ElseIf Not IsNumeric(txtCalculationHeight.Text) OrElse CType(txtCalculationHeight.Text, Single) > 500 Then
             txtIssueError(txtCalculationHeight, "Invalid CALCULATION HEIGHT value.")
         ElseIf Not IsNumeric(txtPesoMolare.Text) OrElse CType(txtPesoMolare.Text, Single) < 0 Then
@@ -210,9 +210,9 @@ Friend Class frmImpattoAcustico
         Dim iFileNumber As Integer
         Dim sLine As String
         Dim s As String
-        Dim sDate As Object
+        Dim oNow As Object
 
-        sDate = Now()
+        oNow = Now()
         Dim sYear As String
         sYear = CStr(Year(Now))
 
@@ -225,7 +225,7 @@ Friend Class frmImpattoAcustico
             PrintLine(iFileNumber, "             http://www.zalronia.com")
             PrintLine(iFileNumber, "----------------------------------------------------")
             PrintLine(iFileNumber, String.Empty)
-            PrintLine(iFileNumber, "File created on " & sDate)
+            PrintLine(iFileNumber, "File created on " & oNow)
             PrintLine(iFileNumber, String.Empty)
 
             PrintLine(iFileNumber, "-----------------------")
