@@ -722,7 +722,7 @@ Public Class frmMapSettings
                     ' give sqrt(100) = 10.
                     rRange = CSng(Math.Sqrt(rQ * ThermalImpact.rTransmissivity / RadiationLevels(i).Value))
                 Else
-                    rRange = CSng((rQ / RadiationLevels(i).Value) ^ 0.4848484992980957)
+                    rRange = CSng((rQ / RadiationLevels(i).Value) ^ 0.4848485F)
                     If Options.Units = UnitsEnum.USC Then
                         rRange = CSng(rRange * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
                     End If
