@@ -298,7 +298,7 @@ Public Class frmMapSettings
             Me.btnRemove.Enabled = True
             Me.btnRemoveAll.Enabled = True
         End If
-        If iLevelsIn >= 10 Then
+        If iLevelsIn >= iMaxLevels Then
             Me.btnAdd.Enabled = False
         End If
 
@@ -370,7 +370,7 @@ Public Class frmMapSettings
 
         iSel = -1
 
-        If iLevelsIn < 10 Then
+        If iLevelsIn < iMaxLevels Then
             Me.btnAdd.Enabled = True
         End If
     End Sub
