@@ -1288,7 +1288,7 @@ Public Class frmMapSettings
             clsLeg.iFntSize = 14
             clsLeg.lFillColors = fColours
             clsLeg.lOutlineColors = lColours
-            clsLeg.iThickness = CInt(4)
+            clsLeg.iThickness = 4
             clsLeg.lFntColor = fColour
             clsLeg.lLabelColors = lLabelColours
             clsLeg.lSingleColor = Color.Black
