@@ -687,7 +687,7 @@ Public Class frmMapSettings
     ''' rRadii by that index. With bKML the radii are in metres, otherwise in base-map units.
     ''' </summary>
     Private Sub FindDistancesThermalRadiation(ByVal bKML As Boolean, ByRef bProceed As Boolean)
-        Dim rConvFact As Single = GetMapConversionFactor((bKML))
+        Dim rConvFact As Single = GetMapConversionFactor(bKML)
 
         Dim rRange As Single
         Dim i As Integer
@@ -755,7 +755,7 @@ Public Class frmMapSettings
     ''' </summary>
     Private Sub FindDistancesNoise(ByVal bKML As Boolean, ByRef bProceed As Boolean)
 
-        Dim rConvFact As Single = GetMapConversionFactor((bKML))
+        Dim rConvFact As Single = GetMapConversionFactor(bKML)
 
         Dim rRange As Single
         Dim rH As Single
