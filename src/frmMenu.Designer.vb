@@ -5,7 +5,7 @@ Partial Class frmMenu
 		MyBase.New()
         'This call is required by the Windows Form Designer.
         InitializeComponent()
-        AddHandler picBaseMap.MouseDown, AddressOf picImageInner_MouseDown
+        AddHandler picBaseMap.MouseDown, AddressOf picBaseMap_MouseDown
     End Sub
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

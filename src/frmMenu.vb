@@ -661,7 +661,7 @@ Friend Class frmMenu
     ''' Records where the left button went down for the panning in MouseMove. While the map is
     ''' being scaled or the stack positioned, the click also fills the open form's pixel boxes.
     ''' </summary>
-    Private Sub picImageInner_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub picBaseMap_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         m_PanStartPoint = New Point(e.X, e.Y)
 
         If BaseMap.bScaling Then
@@ -700,7 +700,7 @@ Friend Class frmMenu
         End If
     End Sub
 
-    Private Sub picImageInner_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBaseMap.MouseMove
+    Private Sub picBaseMap_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBaseMap.MouseMove
 
         ' Show the position
         If BaseMap.dScale > 0 Then
@@ -854,7 +854,7 @@ Friend Class frmMenu
         'If mousedown then we are panning (manually scrolling) the image
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' m_PanStartPoint is the pixel where the left button went down. It is set in
-            ' picImageInner_MouseDown, which the constructor wires to MouseDown.
+            ' picBaseMap_MouseDown, which the constructor wires to MouseDown.
             Dim difx As Integer = m_PanStartPoint.X - e.X
             Dim dify As Integer = m_PanStartPoint.Y - e.Y
 
