@@ -728,7 +728,7 @@ Friend Class frmMenu
         Dim rPixelY As Single
         Dim rUnitsX As Single
         Dim rUnitsY As Single
-        Dim rDistancePixels2 As Single
+        Dim rDistanceUnits2 As Single
         Dim rDistanceUnits As Single
 
         Dim oPtMouse As System.Drawing.Point
@@ -782,10 +782,10 @@ Friend Class frmMenu
             rUnitsX = (e.X - BaseMap.PointIniPixels.X) * BaseMap.dScale + BaseMap.PointIniUnits.X
             rUnitsY = (BaseMap.PointIniPixels.Y - e.Y) * BaseMap.dScale + BaseMap.PointIniUnits.Y
 
-            ' Despite the variable's name, this is the squared distance from the stack in map
+            ' This is the squared distance from the stack in map
             ' units, not in pixels.
-            rDistancePixels2 = (rUnitsX - BaseMap.PointStackUnits.X) * (rUnitsX - BaseMap.PointStackUnits.X) + (rUnitsY - BaseMap.PointStackUnits.Y) * (rUnitsY - BaseMap.PointStackUnits.Y)
-            rDistanceUnits = CSng(Math.Sqrt(CDbl(rDistancePixels2)))
+            rDistanceUnits2 = (rUnitsX - BaseMap.PointStackUnits.X) * (rUnitsX - BaseMap.PointStackUnits.X) + (rUnitsY - BaseMap.PointStackUnits.Y) * (rUnitsY - BaseMap.PointStackUnits.Y)
+            rDistanceUnits = CSng(Math.Sqrt(CDbl(rDistanceUnits2)))
 
             Dim rThermalRadiation As Single
             rThermalRadiation = oRadiation.GetThermalRadiationAtPoint(rUnitsX, rUnitsY)
@@ -835,9 +835,9 @@ Friend Class frmMenu
             rUnitsX = (e.X - BaseMap.PointIniPixels.X) * BaseMap.dScale + BaseMap.PointIniUnits.X
             rUnitsY = (BaseMap.PointIniPixels.Y - e.Y) * BaseMap.dScale + BaseMap.PointIniUnits.Y
 
-            rDistancePixels2 = (rUnitsX - BaseMap.PointStackUnits.X) * (rUnitsX - BaseMap.PointStackUnits.X) + _
+            rDistanceUnits2 = (rUnitsX - BaseMap.PointStackUnits.X) * (rUnitsX - BaseMap.PointStackUnits.X) + _
                                (rUnitsY - BaseMap.PointStackUnits.Y) * (rUnitsY - BaseMap.PointStackUnits.Y)
-            rDistanceUnits = CSng(Math.Sqrt(CDbl(rDistancePixels2)))
+            rDistanceUnits = CSng(Math.Sqrt(CDbl(rDistanceUnits2)))
 
             Dim rNoiseLevel As Single
             ' The level is worked out from the reference value rNoise30m plus the stack and cursor
