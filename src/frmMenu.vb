@@ -731,7 +731,7 @@ Friend Class frmMenu
         Dim rDistanceUnits2 As Single
         Dim rDistanceUnits As Single
 
-        Dim oPtMouse As System.Drawing.Point
+        Dim oPtStack As System.Drawing.Point
 
         ' If the map shows thermal radiation, then
         ' when the mouse moves above the map
@@ -744,7 +744,7 @@ Friend Class frmMenu
                 ' e passare pure i dati discendenti dal dimensionamento
                 ' (è possibile che nel frattempo siano state cambiate le unità)
 
-                oPtMouse = New System.Drawing.Point(BaseMap.PointStackUnits.X, BaseMap.PointStackUnits.Y)
+                oPtStack = New System.Drawing.Point(BaseMap.PointStackUnits.X, BaseMap.PointStackUnits.Y)
 
                 oRadiation = New clsRadiation
                 oRadiation.Units = Options.Units
@@ -767,7 +767,7 @@ Friend Class frmMenu
                 oRadiation.WindSpeed = ThermalImpact.rWindSpeed
                 oRadiation.WindDirection = ThermalImpact.rWindDirection
                 oRadiation.CalculationHeight = ThermalImpact.rCalculationHeight
-                oRadiation.StackCoordinates = oPtMouse
+                oRadiation.StackCoordinates = oPtStack
 
                 ' ModifyUnits is called after every property is set, because units may have
                 ' changed since the sizing.
@@ -810,7 +810,7 @@ Friend Class frmMenu
                 ' e passare pure i dati discendenti dal dimensionamento
                 ' (è possibile che nel frattempo siano state cambiate le unità)
 
-                oPtMouse = New System.Drawing.Point(BaseMap.PointStackUnits.X, BaseMap.PointStackUnits.Y)
+                oPtStack = New System.Drawing.Point(BaseMap.PointStackUnits.X, BaseMap.PointStackUnits.Y)
 
                 oNoise = New clsNoise
                 oNoise.Units = Options.Units
