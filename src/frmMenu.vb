@@ -1101,12 +1101,12 @@ Friend Class frmMenu
 
     Private Sub SendEmail()
 
-        Dim sSubject As String = "mailto:info@vendor.example?subject=Feedback for: "
-        sSubject = sSubject & Application.ProductName & Space(1) & Application.ProductVersion & Space(1) & "(" & ProgramInfo.sDate & ")"
-        sSubject &= "&body=Please write your feedback in English."
+        Dim sMailTo As String = "mailto:info@vendor.example?subject=Feedback for: "
+        sMailTo = sMailTo & Application.ProductName & Space(1) & Application.ProductVersion & Space(1) & "(" & ProgramInfo.sDate & ")"
+        sMailTo &= "&body=Please write your feedback in English."
 
         Try
-            System.Diagnostics.Process.Start(sSubject)
+            System.Diagnostics.Process.Start(sMailTo)
         Catch ex As Exception
             Dim sError As String = "Error opening email program." & vbCrLf
             sError &= ex.Message
