@@ -298,7 +298,7 @@ Public Class frmMapSettings
             Me.btnRemove.Enabled = True
             Me.btnRemoveAll.Enabled = True
         End If
-        If iLevelsIn >= 10 Then
+        If iLevelsIn >= iMaxLevels Then
             Me.btnAdd.Enabled = False
         End If
 
@@ -370,7 +370,7 @@ Public Class frmMapSettings
 
         iSel = -1
 
-        If iLevelsIn < 10 Then
+        If iLevelsIn < iMaxLevels Then
             Me.btnAdd.Enabled = True
         End If
     End Sub
@@ -687,7 +687,7 @@ Public Class frmMapSettings
     ''' rRadii by that index. With bKML the radii are in metres, otherwise in base-map units.
     ''' </summary>
     Private Sub FindDistancesThermalRadiation(ByVal bKML As Boolean, ByRef bProceed As Boolean)
-        Dim rConvFact As Single = GetMapConversionFactor((bKML))
+        Dim rConvFact As Single = GetMapConversionFactor(bKML)
 
         Dim rRange As Single
         Dim i As Integer
@@ -722,7 +722,7 @@ Public Class frmMapSettings
                     ' give sqrt(100) = 10.
                     rRange = CSng(Math.Sqrt(rQ * ThermalImpact.rTransmissivity / RadiationLevels(i).Value))
                 Else
-                    rRange = CSng((rQ / RadiationLevels(i).Value) ^ 0.4848484992980957)
+                    rRange = CSng((rQ / RadiationLevels(i).Value) ^ 0.4848485F)
                     If Options.Units = UnitsEnum.USC Then
                         rRange = CSng(rRange * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
                     End If
@@ -755,7 +755,7 @@ Public Class frmMapSettings
     ''' </summary>
     Private Sub FindDistancesNoise(ByVal bKML As Boolean, ByRef bProceed As Boolean)
 
-        Dim rConvFact As Single = GetMapConversionFactor((bKML))
+        Dim rConvFact As Single = GetMapConversionFactor(bKML)
 
         Dim rRange As Single
         Dim rH As Single
@@ -1288,7 +1288,7 @@ Public Class frmMapSettings
             clsLeg.iFntSize = 14
             clsLeg.lFillColors = fColours
             clsLeg.lOutlineColors = lColours
-            clsLeg.iThickness = CInt(4)
+            clsLeg.iThickness = 4
             clsLeg.lFntColor = fColour
             clsLeg.lLabelColors = lLabelColours
             clsLeg.lSingleColor = Color.Black

@@ -661,7 +661,7 @@ Friend Class frmMenu
     ''' Records where the left button went down for the panning in MouseMove. While the map is
     ''' being scaled or the stack positioned, the click also fills the open form's pixel boxes.
     ''' </summary>
-    Private Sub picImageInner_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub picBaseMap_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         m_PanStartPoint = New Point(e.X, e.Y)
 
         If BaseMap.bScaling Then
@@ -700,7 +700,7 @@ Friend Class frmMenu
         End If
     End Sub
 
-    Private Sub picImageInner_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBaseMap.MouseMove
+    Private Sub picBaseMap_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBaseMap.MouseMove
 
         ' Show the position
         If BaseMap.dScale > 0 Then
@@ -728,10 +728,10 @@ Friend Class frmMenu
         Dim rPixelY As Single
         Dim rUnitsX As Single
         Dim rUnitsY As Single
-        Dim rDistancePixels2 As Single
+        Dim rDistanceUnits2 As Single
         Dim rDistanceUnits As Single
 
-        Dim oPtMouse As System.Drawing.Point
+        Dim oPtStack As System.Drawing.Point
 
         ' If the map shows thermal radiation, then
         ' when the mouse moves above the map
@@ -744,7 +744,7 @@ Friend Class frmMenu
                 ' e passare pure i dati discendenti dal dimensionamento
                 ' (è possibile che nel frattempo siano state cambiate le unità)
 
-                oPtMouse = New System.Drawing.Point(BaseMap.PointStackUnits.X, BaseMap.PointStackUnits.Y)
+                oPtStack = New System.Drawing.Point(BaseMap.PointStackUnits.X, BaseMap.PointStackUnits.Y)
 
                 oRadiation = New clsRadiation
                 oRadiation.Units = Options.Units
@@ -767,7 +767,7 @@ Friend Class frmMenu
                 oRadiation.WindSpeed = ThermalImpact.rWindSpeed
                 oRadiation.WindDirection = ThermalImpact.rWindDirection
                 oRadiation.CalculationHeight = ThermalImpact.rCalculationHeight
-                oRadiation.StackCoordinates = oPtMouse
+                oRadiation.StackCoordinates = oPtStack
 
                 ' ModifyUnits is called after every property is set, because units may have
                 ' changed since the sizing.
@@ -782,10 +782,10 @@ Friend Class frmMenu
             rUnitsX = (e.X - BaseMap.PointIniPixels.X) * BaseMap.dScale + BaseMap.PointIniUnits.X
             rUnitsY = (BaseMap.PointIniPixels.Y - e.Y) * BaseMap.dScale + BaseMap.PointIniUnits.Y
 
-            ' Despite the variable's name, this is the squared distance from the stack in map
+            ' This is the squared distance from the stack in map
             ' units, not in pixels.
-            rDistancePixels2 = (rUnitsX - BaseMap.PointStackUnits.X) * (rUnitsX - BaseMap.PointStackUnits.X) + (rUnitsY - BaseMap.PointStackUnits.Y) * (rUnitsY - BaseMap.PointStackUnits.Y)
-            rDistanceUnits = CSng(Math.Sqrt(CDbl(rDistancePixels2)))
+            rDistanceUnits2 = (rUnitsX - BaseMap.PointStackUnits.X) * (rUnitsX - BaseMap.PointStackUnits.X) + (rUnitsY - BaseMap.PointStackUnits.Y) * (rUnitsY - BaseMap.PointStackUnits.Y)
+            rDistanceUnits = CSng(Math.Sqrt(CDbl(rDistanceUnits2)))
 
             Dim rThermalRadiation As Single
             rThermalRadiation = oRadiation.GetThermalRadiationAtPoint(rUnitsX, rUnitsY)
@@ -810,7 +810,7 @@ Friend Class frmMenu
                 ' e passare pure i dati discendenti dal dimensionamento
                 ' (è possibile che nel frattempo siano state cambiate le unità)
 
-                oPtMouse = New System.Drawing.Point(BaseMap.PointStackUnits.X, BaseMap.PointStackUnits.Y)
+                oPtStack = New System.Drawing.Point(BaseMap.PointStackUnits.X, BaseMap.PointStackUnits.Y)
 
                 oNoise = New clsNoise
                 oNoise.Units = Options.Units
@@ -835,9 +835,9 @@ Friend Class frmMenu
             rUnitsX = (e.X - BaseMap.PointIniPixels.X) * BaseMap.dScale + BaseMap.PointIniUnits.X
             rUnitsY = (BaseMap.PointIniPixels.Y - e.Y) * BaseMap.dScale + BaseMap.PointIniUnits.Y
 
-            rDistancePixels2 = (rUnitsX - BaseMap.PointStackUnits.X) * (rUnitsX - BaseMap.PointStackUnits.X) + _
+            rDistanceUnits2 = (rUnitsX - BaseMap.PointStackUnits.X) * (rUnitsX - BaseMap.PointStackUnits.X) + _
                                (rUnitsY - BaseMap.PointStackUnits.Y) * (rUnitsY - BaseMap.PointStackUnits.Y)
-            rDistanceUnits = CSng(Math.Sqrt(CDbl(rDistancePixels2)))
+            rDistanceUnits = CSng(Math.Sqrt(CDbl(rDistanceUnits2)))
 
             Dim rNoiseLevel As Single
             ' The level is worked out from the reference value rNoise30m plus the stack and cursor
@@ -854,7 +854,7 @@ Friend Class frmMenu
         'If mousedown then we are panning (manually scrolling) the image
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' m_PanStartPoint is the pixel where the left button went down. It is set in
-            ' picImageInner_MouseDown, which the constructor wires to MouseDown.
+            ' picBaseMap_MouseDown, which the constructor wires to MouseDown.
             Dim difx As Integer = m_PanStartPoint.X - e.X
             Dim dify As Integer = m_PanStartPoint.Y - e.Y
 
@@ -1101,12 +1101,12 @@ Friend Class frmMenu
 
     Private Sub SendEmail()
 
-        Dim sSubject As String = "mailto:info@vendor.example?subject=Feedback for: "
-        sSubject = sSubject & Application.ProductName & Space(1) & Application.ProductVersion & Space(1) & "(" & ProgramInfo.sDate & ")"
-        sSubject &= "&body=Please write your feedback in English."
+        Dim sMailTo As String = "mailto:info@vendor.example?subject=Feedback for: "
+        sMailTo = sMailTo & Application.ProductName & Space(1) & Application.ProductVersion & Space(1) & "(" & ProgramInfo.sDate & ")"
+        sMailTo &= "&body=Please write your feedback in English."
 
         Try
-            System.Diagnostics.Process.Start(sSubject)
+            System.Diagnostics.Process.Start(sMailTo)
         Catch ex As Exception
             Dim sError As String = "Error opening email program." & vbCrLf
             sError &= ex.Message
