@@ -179,10 +179,10 @@ Public Class clsSizing
 
     Public Sub Sizing()
         Dim StackAreaInitial As Single
-        Dim PowerKW As Single
-        Dim WindSpeed As Single
-        Dim Area As Single
-        Dim FlameLength As Single
+        Dim FlowRatePerSecond As Single
+        Dim SpeedRatio As Single
+        Dim VolumeFlow As Single
+        Dim DistanceSquared As Single
         Dim SonicVelocity As Single
         Dim HorizontalDistance, VerticalDistance As Single
 
@@ -194,27 +194,26 @@ Public Class clsSizing
         m_StackDiameter = CSng(System.Math.Sqrt(StackAreaInitial))
 
         ' Turns a flow per hour into per second, e.g. 7200 / 3600 = 2.
-        PowerKW = m_FlowRate / 3600.0F
-        m_HeatReleased = PowerKW * m_HeatCombustion
+        FlowRatePerSecond = m_FlowRate / 3600.0F
+        m_HeatReleased = FlowRatePerSecond * m_HeatCombustion
         ' Heat released is scaled by 1000 before the power. For example, 1000 gives 0.0118 *
         ' 1e6^0.4159, about 3.69.
         m_FlameLength = CSng(0.0118F * (1000.0 * m_HeatReleased) ^ 0.4159F)
 
         ' 22.4 with 273.15 is the ideal-gas molar volume at 273.15 K, so this grows linearly with
         ' flowing temperature.
-        Area = CSng((m_FlowRate / 3600.0F) * 22.4 / m_MolecularMass * m_FlowingTemperature / 273.15)
+        VolumeFlow = CSng((m_FlowRate / 3600.0F) * 22.4 / m_MolecularMass * m_FlowingTemperature / 273.15)
         ' The PEMEX branch keeps this exit speed. The other branch replaces it.
-        m_ExitSpeed = CSng(Area / (System.Math.PI / 4 * StackAreaInitial))
+        m_ExitSpeed = CSng(VolumeFlow / (System.Math.PI / 4 * StackAreaInitial))
 
-        ' This local shadows the FlameLength property and holds a squared distance. The height
-        ' steps take its square root.
-        FlameLength = CSng(m_Transmissivity * m_FractionRadiated * m_HeatReleased / (4.0F * System.Math.PI * m_AllowableMaximumRadiation))
+        ' This local holds a squared distance. The height steps take its square root.
+        DistanceSquared = CSng(m_Transmissivity * m_FractionRadiated * m_HeatReleased / (4.0F * System.Math.PI * m_AllowableMaximumRadiation))
 
         If (m_CalculationMethod = MethodEnum.Simple) Then
             ' PEMEX uses wind over exit speed, while the other method uses exit over wind speed.
             ' Do not swap them.
-            WindSpeed = m_DesignWindSpeed / m_ExitSpeed
-            Call Tilting(WindSpeed, m_FlameLength, HorizontalDistance, VerticalDistance)
+            SpeedRatio = m_DesignWindSpeed / m_ExitSpeed
+            Call Tilting(SpeedRatio, m_FlameLength, HorizontalDistance, VerticalDistance)
             m_HorizontalDistanceToFlameCentre = CSng(0.5 * HorizontalDistance)
             m_VerticalDistanceToFlameCentre = CSng(0.5 * VerticalDistance)
         Else
@@ -224,33 +223,33 @@ Public Class clsSizing
 
             Dim ucf As Single, Dc As Single
 
-            WindSpeed = m_ExitSpeed / m_DesignWindSpeed
-            ucf = m_ExplosiveLimit * WindSpeed * (m_MolecularMass / m_AirMolecularMass)
+            SpeedRatio = m_ExitSpeed / m_DesignWindSpeed
+            ucf = m_ExplosiveLimit * SpeedRatio * (m_MolecularMass / m_AirMolecularMass)
             ' Air temperature is used only here.
-            Dc = CSng(m_StackDiameter * WindSpeed * System.Math.Sqrt(m_AirTemperature * m_MolecularMass / (m_AirMolecularMass * m_FlowingTemperature)))
+            Dc = CSng(m_StackDiameter * SpeedRatio * System.Math.Sqrt(m_AirTemperature * m_MolecularMass / (m_AirMolecularMass * m_FlowingTemperature)))
 
             m_HorizontalDistanceToFlameCentre = rXTiltingBrzustowskiSommer(ucf, Dc)
             m_VerticalDistanceToFlameCentre = rYTiltingBrzustowskiSommer(ucf, Dc)
         End If
 
-        ' Solves FlameLength = dx^2 + (h + yc)^2 for h. A negative remainder means no height meets
+        ' Solves DistanceSquared = dx^2 + (h + yc)^2 for h. A negative remainder means no height meets
         ' the limit at that distance.
         If (m_DesignCriteriaHorizontal) Then
-            Dim Dtmp As Single
-            Dim Dtmpf As Single
-            Dtmp = m_AllowableRadiationDistance - m_HorizontalDistanceToFlameCentre
-            Dtmpf = FlameLength - Dtmp * Dtmp
-            If (Dtmpf < 0.0F) Then
+            Dim HorizontalGap As Single
+            Dim VerticalGapSquared As Single
+            HorizontalGap = m_AllowableRadiationDistance - m_HorizontalDistanceToFlameCentre
+            VerticalGapSquared = DistanceSquared - HorizontalGap * HorizontalGap
+            If (VerticalGapSquared < 0.0F) Then
                 m_StackHeight = -1.0F
             Else
                 ' SonicVelocity is reused as scratch, since its earlier value is no longer needed.
-                SonicVelocity = CSng(System.Math.Sqrt(Dtmpf))
+                SonicVelocity = CSng(System.Math.Sqrt(VerticalGapSquared))
                 m_StackHeight = SonicVelocity - m_VerticalDistanceToFlameCentre
             End If
         Else
             Dim Dtmp As Single
-            ' The point lies under the flame centre, so h = sqrt(FlameLength) - yc.
-            Dtmp = CSng(System.Math.Sqrt(FlameLength) - m_VerticalDistanceToFlameCentre)
+            ' The point lies under the flame centre, so h = sqrt(DistanceSquared) - yc.
+            Dtmp = CSng(System.Math.Sqrt(DistanceSquared) - m_VerticalDistanceToFlameCentre)
             m_StackHeight = Dtmp
         End If
 
