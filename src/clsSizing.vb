@@ -247,10 +247,8 @@ Public Class clsSizing
                 m_StackHeight = SonicVelocity - m_VerticalDistanceToFlameCentre
             End If
         Else
-            Dim Dtmp As Single
             ' The point lies under the flame centre, so h = sqrt(DistanceSquared) - yc.
-            Dtmp = CSng(System.Math.Sqrt(DistanceSquared) - m_VerticalDistanceToFlameCentre)
-            m_StackHeight = Dtmp
+            m_StackHeight = CSng(System.Math.Sqrt(DistanceSquared) - m_VerticalDistanceToFlameCentre)
         End If
 
         ' This also replaces the -1 above, so callers never see it. NaN fails the test and passes
