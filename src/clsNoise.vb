@@ -191,7 +191,7 @@ Public Class clsNoise
                 ' Since the table ascends, only one interval matches. For example, ratio 2.0 lies
                 ' between 1.9303 and 2.0364 and gives 38.5693 + 20.51 * 0.0697 ≈ 40.0.
                 If (rPressure(i) <= m_PressureRatio) And (m_PressureRatio < rPressure(i + 1)) Then
-                    rDeltaNoise = CSng((((r30Noise(i + 1) - r30Noise(i)) / (rPressure(i + 1) - rPressure(i))) * (m_PressureRatio - rPressure(i)) + r30Noise(i)))
+                    rDeltaNoise = ((r30Noise(i + 1) - r30Noise(i)) / (rPressure(i + 1) - rPressure(i))) * (m_PressureRatio - rPressure(i)) + r30Noise(i)
                 End If
             Next
         End If
