@@ -84,7 +84,7 @@ Public Class clsNoise
     ''' every call divides again. Molecular mass and the Cp ratio are used as given.
     ''' </summary>
     Public Sub ModifyUnits()
-        If m_Units = 0 Then Exit Sub
+        If m_Units = UnitsEnum.SI Then Exit Sub
         m_StackHeight = CSng(m_StackHeight / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString)))
         m_FlowRate = CSng(m_FlowRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.MassFlowRate.ToString)))
         m_FlowingTemperature = CSng(m_FlowingTemperature / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Temperature.ToString)))
@@ -224,7 +224,7 @@ Public Class clsNoise
 #Region "Properties- Output"
     Public ReadOnly Property CSound() As Single
         Get
-            If m_Units = 0 Then
+            If m_Units = UnitsEnum.SI Then
                 CSound = m_CSound
             Else
                 CSound = CSng(m_CSound * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString)))
@@ -242,7 +242,7 @@ Public Class clsNoise
             Dim i As Integer
             ' The stored distances stay in internal units, so every read converts them afresh.
             Dim rDistances() As Single = CType(m_Distances.Clone(), Single())
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 For i = 0 To m_StepsNumber
                     rDistances(i) = CSng(m_Distances(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
                 Next

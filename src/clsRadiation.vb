@@ -158,7 +158,7 @@ Public Class clsRadiation
     ''' fraction radiated and the molecular masses are used as given.
     ''' </summary>
     Public Sub ModifyUnits()
-        If m_Units = 0 Then Exit Sub
+        If m_Units = UnitsEnum.SI Then Exit Sub
         m_StackHeight = CSng(m_StackHeight / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString)))
         m_ExitSpeed = CSng(m_ExitSpeed / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString)))
         m_WindSpeed = CSng(m_WindSpeed / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString)))
@@ -181,7 +181,7 @@ Public Class clsRadiation
         ' Method 0 passes wind/exit speed to Tilting. Any other value passes exit/wind speed to
         ' the Brzustowski-Sommer functions. Single division by a zero speed gives Infinity or NaN,
         ' not an exception.
-        If (m_CalculationMethod = 0) Then
+        If (m_CalculationMethod = MethodEnum.Simple) Then
             Dim rRapVel As Single = m_WindSpeed / m_ExitSpeed
             Dim rX As Single
             Dim rY As Single
@@ -248,7 +248,7 @@ Public Class clsRadiation
         Dim rTrasm As Single
         Dim rDelta_quadro As Single
         'Calculate Angle and (x, y, z) coordinates
-        If (m_CalculationMethod = 0) Then
+        If (m_CalculationMethod = MethodEnum.Simple) Then
             Dim rSpeedRatio As Single = m_WindSpeed / m_ExitSpeed
             Dim rXTilting As Single
             Dim rYTilting As Single
@@ -300,7 +300,7 @@ Public Class clsRadiation
             ' Only m_Units = 1 converts outputs back to display units, into a copy, so the stored
             ' values stay in internal units and every read converts them afresh.
             Dim rDistances() As Single = CType(m_Distances.Clone(), Single())
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 For i = 0 To m_StepsNumber
                     rDistances(i) = CSng(m_Distances(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
                 Next
@@ -312,7 +312,7 @@ Public Class clsRadiation
         Get
             Dim i As Integer
             Dim rRadiation() As Single = CType(m_Radiation.Clone(), Single())
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 For i = 0 To m_StepsNumber
                     rRadiation(i) = CSng(m_Radiation(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.ThermalRadiation.ToString)))
                 Next
@@ -322,7 +322,7 @@ Public Class clsRadiation
     End Property
     Public ReadOnly Property RadiantPointD() As Single
         Get
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 RadiantPointD = CSng(m_RadiantPointD * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
             Else
                 RadiantPointD = m_RadiantPointD
@@ -331,7 +331,7 @@ Public Class clsRadiation
     End Property
     Public ReadOnly Property RadiantPointZ() As Single
         Get
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 ' The vertical coordinate is converted with the Height factor, while the
                 ' horizontal offset uses Distance.
                 RadiantPointZ = CSng(m_RadiantPointZ * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString)))
