@@ -177,7 +177,7 @@ Public Class clsRadiation
     ''' </summary>
     Public Sub CalculateThermalRadiation()
         Dim rQ As Single
-        Dim rAng As Single
+        Dim rVerticalDistance As Single
         ' Method 0 passes wind/exit speed to Tilting. Any other value passes exit/wind speed to
         ' the Brzustowski-Sommer functions. Single division by a zero speed gives Infinity or NaN,
         ' not an exception.
@@ -188,16 +188,16 @@ Public Class clsRadiation
             Tilting(rRapVel, m_FlameLength, rX, rY)
             ' The radiant point sits at half the tilted flame's horizontal and vertical extent.
             m_RadiantPointD = CSng(0.5 * rX)
-            rAng = CSng(0.5 * rY)
+            rVerticalDistance = CSng(0.5 * rY)
         Else
             Dim rRapVel As Single = m_ExitSpeed / m_WindSpeed
             Dim rEsR As Single = m_ExplosiveLimit * rRapVel * (m_MolecularMass / m_AirMolecularMass)
             Dim rDefR As Single = CSng(m_StackDiameter * rRapVel * Math.Sqrt(m_AirTemperature * m_MolecularMass / (m_AirMolecularMass * m_FlowingTemperature)))
             m_RadiantPointD = rXTiltingBrzustowskiSommer(rEsR, rDefR)
-            rAng = rYTiltingBrzustowskiSommer(rEsR, rDefR)
+            rVerticalDistance = rYTiltingBrzustowskiSommer(rEsR, rDefR)
         End If
         ' This is the height of the radiant point above the receiver plane, not above ground.
-        m_RadiantPointZ = m_StackHeight + rAng - m_CalculationHeight
+        m_RadiantPointZ = m_StackHeight + rVerticalDistance - m_CalculationHeight
         ' A negative wind direction skips this, so X and Y keep their previous values (zero on a
         ' new object).
         If m_WindDirection >= 0 Then
@@ -241,9 +241,9 @@ Public Class clsRadiation
     ''' </summary>
     Public Function GetThermalRadiationAtPoint(ByVal rX As Single, ByVal rY As Single) As Single
         Dim rQ As Single
-        Dim rAng As Single
+        Dim rVerticalDistance As Single
         Dim k As Single
-        Dim rZ As Single
+        Dim rZ_quadro As Single
         Dim rD As Single
         Dim rTrasm As Single
         Dim rDelta_quadro As Single
@@ -254,15 +254,15 @@ Public Class clsRadiation
             Dim rYTilting As Single
             Tilting(rSpeedRatio, m_FlameLength, rXTilting, rYTilting)
             m_RadiantPointD = CSng(0.5 * rXTilting)
-            rAng = CSng(0.5 * rYTilting)
+            rVerticalDistance = CSng(0.5 * rYTilting)
         Else
             Dim rSpeedRatio As Single = m_ExitSpeed / m_WindSpeed
             Dim rES_r As Single = m_ExplosiveLimit * rSpeedRatio * (m_MolecularMass / m_AirMolecularMass)
             Dim rDef_r As Single = CSng(m_StackDiameter * rSpeedRatio * Math.Sqrt(m_AirTemperature * m_MolecularMass / (m_AirMolecularMass * m_FlowingTemperature)))
             m_RadiantPointD = rXTiltingBrzustowskiSommer(rES_r, rDef_r)
-            rAng = rYTiltingBrzustowskiSommer(rES_r, rDef_r)
+            rVerticalDistance = rYTiltingBrzustowskiSommer(rES_r, rDef_r)
         End If
-        m_RadiantPointZ = m_StackHeight + rAng - m_CalculationHeight
+        m_RadiantPointZ = m_StackHeight + rVerticalDistance - m_CalculationHeight
         If m_WindDirection >= 0 Then
             Dim rAngle As Single = CSng((270 - m_WindDirection) * Math.PI / 180)
             m_RadiantPointX = CSng(m_StackCoordinates.X + m_RadiantPointD * Math.Cos(rAngle))
@@ -270,14 +270,14 @@ Public Class clsRadiation
         End If
         'Calculate irradiation
         k = CSng(m_FractionRadiated * m_HeatReleased / (4 * Math.PI))
-        rZ = m_RadiantPointZ * m_RadiantPointZ
+        rZ_quadro = m_RadiantPointZ * m_RadiantPointZ
         rTrasm = m_Transmissivity
         ' The horizontal part is measured from the radiant point's map position, not from the
         ' stack.
         rDelta_quadro = (rX - m_RadiantPointX) * (rX - m_RadiantPointX) + (rY - m_RadiantPointY) * (rY - m_RadiantPointY)
         rD = CSng(Math.Sqrt(rDelta_quadro))
         ' The variable now holds the full squared slant distance.
-        rDelta_quadro = (rZ + rD * rD)
+        rDelta_quadro = (rZ_quadro + rD * rD)
         If Not m_ConstantTransmissivity Then
             Dim rDistance As Single = CSng(Math.Sqrt(rDelta_quadro))
             rTrasm = rGetTransmissivity(rDistance, m_RelativeHumidity)
