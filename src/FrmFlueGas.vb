@@ -126,7 +126,7 @@ Public Class frmFlueGas
 
 
     ''' <summary>
-    ''' Row i always mirrors StreamSubstances(i). GetFuelFasStreamComposition and btnAdd_Click rely
+    ''' Row i always mirrors StreamSubstances(i). GetFuelGasStreamComposition and btnAdd_Click rely
     ''' on that order.
     ''' </summary>
     Private Sub InitialiseListView()
@@ -492,7 +492,7 @@ Public Class frmFlueGas
         '
         '*** Amount ***
         'NOTE: we assume values are already verified
-        Call GetFuelFasStreamComposition()
+        Call GetFuelGasStreamComposition()
         '
         '*** Air ***
         'NOTE: we assume values are already verified
@@ -653,7 +653,7 @@ Public Class frmFlueGas
 
     End Function
 
-    Private Sub GetFuelFasStreamComposition()
+    Private Sub GetFuelGasStreamComposition()
 
         Dim i As Integer
         For i = 0 To iStreamSubstances - 1
