@@ -131,7 +131,7 @@ Public Class frmFlueGas
     ''' </summary>
     Private Sub InitialiseListView()
 
-        Dim iTotal As Single = 0.0
+        Dim rTotal As Single = 0.0
 
         ' Set the view to show details.
         With lstViewStream
@@ -158,12 +158,12 @@ Public Class frmFlueGas
                 lvItem.SubItems.Add(StreamSubstances(i).rVolumePercent.ToString)
                 .Items.Add(lvItem)
                 lvItem = Nothing
-                iTotal = iTotal + StreamSubstances(i).rVolumePercent
+                rTotal = rTotal + StreamSubstances(i).rVolumePercent
             Next i
         End With
 
         'Write total value
-        lblTotalAmountValue.Text = iTotal.ToString("f3")
+        lblTotalAmountValue.Text = rTotal.ToString("f3")
 
     End Sub
 
@@ -238,7 +238,7 @@ Public Class frmFlueGas
 
     Private Sub InitialiseListViewAir()
 
-        Dim iTotal As Single = 0.0
+        Dim rTotal As Single = 0.0
 
         ' Set the view to show details.
         With lstViewAir
@@ -264,12 +264,12 @@ Public Class frmFlueGas
                 lvItem.SubItems.Add(AirSubstances(i).rVolumePercent.ToString)
                 .Items.Add(lvItem)
                 lvItem = Nothing
-                iTotal = iTotal + AirSubstances(i).rVolumePercent
+                rTotal = rTotal + AirSubstances(i).rVolumePercent
             Next i
         End With
 
         'Write total value
-        lblTotalAmountValueAir.Text = iTotal.ToString("f3")
+        lblTotalAmountValueAir.Text = rTotal.ToString("f3")
 
     End Sub
 
@@ -680,15 +680,15 @@ Public Class frmFlueGas
     ''' </summary>
     Private Sub GetLowerExplosiveLimit()
 
-        Dim rFactorial As Single = 0.0
+        Dim rSum As Single = 0.0
         Dim i As Integer
         For i = 0 To iStreamSubstances - 1
             If StreamSubstances(i).rLowerExplosiveLimit > 0.0 Then
-                rFactorial = rFactorial + (StreamSubstances(i).rVolumePercent * 0.01 / StreamSubstances(i).rLowerExplosiveLimit)
+                rSum = rSum + (StreamSubstances(i).rVolumePercent * 0.01 / StreamSubstances(i).rLowerExplosiveLimit)
             End If
         Next i
-        If rFactorial > 0.0 Then
-            Stream.rLowerExplosiveLimit = 1.0 / rFactorial
+        If rSum > 0.0 Then
+            Stream.rLowerExplosiveLimit = 1.0 / rSum
         Else
             Stream.rLowerExplosiveLimit = 0.0
         End If
@@ -700,15 +700,15 @@ Public Class frmFlueGas
     ''' </summary>
     Private Sub GetUpperExplosiveLimit()
 
-        Dim rFactorial As Single = 0.0
+        Dim rSum As Single = 0.0
         Dim i As Integer
         For i = 0 To iStreamSubstances - 1
             If StreamSubstances(i).rUpperExplosiveLimit > 0.0 Then
-                rFactorial = rFactorial + (StreamSubstances(i).rVolumePercent * 0.01 / StreamSubstances(i).rUpperExplosiveLimit)
+                rSum = rSum + (StreamSubstances(i).rVolumePercent * 0.01 / StreamSubstances(i).rUpperExplosiveLimit)
             End If
         Next i
-        If rFactorial > 0.0 Then
-            Stream.rUpperExplosiveLimit = 1.0 / rFactorial
+        If rSum > 0.0 Then
+            Stream.rUpperExplosiveLimit = 1.0 / rSum
         Else
             Stream.rUpperExplosiveLimit = 0.0
         End If
@@ -806,8 +806,8 @@ Public Class frmFlueGas
     ''' </summary>
     Private Sub GetFlueGasProperties()
 
-        ' j and hh hold the water and oxygen indices found by name.
-        Dim i, j, hh As Integer
+        ' iH2O and iO2 hold the water and oxygen indices found by name.
+        Dim i, iH2O, iO2 As Integer
         ' rFraction1 is the dry share of wet gas, and rFraction2 the reference O2 correction.
         Dim rFraction1, rFraction2 As Single
 
@@ -870,16 +870,16 @@ Public Class frmFlueGas
             'Note: index starts from 0
 
             'Get index of H2O and O2
-            j = -1
+            iH2O = -1
             ' If no entry is named H2O or O2, the index stays -1 and the lookups below throw. The
             ' Catch at the end of this method handles that.
-            hh = -1
+            iO2 = -1
             For i = 0 To iFlueGasSubstances - 1
                 If FlueGasSubstances(i).sName.ToUpper = "H2O" Then
-                    j = i
+                    iH2O = i
                 End If
                 If FlueGasSubstances(i).sName.ToUpper = "O2" Then
-                    hh = i
+                    iO2 = i
                 End If
             Next i
 
@@ -900,7 +900,7 @@ Public Class frmFlueGas
             Next i
 
             'Water vapor percent
-            FlueGas.rH2O = FlueGasSubstances(j).rVolumePercent
+            FlueGas.rH2O = FlueGasSubstances(iH2O).rVolumePercent
             ' This is the dry share of the wet gas: 17.4% water in the methane example gives
             ' 0.826. Wet concentrations are divided by it to get dry ones, and wet volume flow is
             ' multiplied by it.
@@ -908,7 +908,7 @@ Public Class frmFlueGas
 
             'Volume fraction: dry
             For i = 0 To iFlueGasSubstances - 1
-                ' Here index 3 is taken as water, while j above is found by name. The water entry
+                ' Here index 3 is taken as water, while iH2O above is found by name. The water entry
                 ' must therefore sit at index 3 and be named H2O for the dry basis to agree with
                 ' FlueGas.rH2O.
                 If i = 3 Then
@@ -919,7 +919,7 @@ Public Class frmFlueGas
             Next
 
             'Oxygen percent
-            FlueGas.rO2 = FlueGasSubstances(hh).rVolumePercentDry
+            FlueGas.rO2 = FlueGasSubstances(iO2).rVolumePercentDry
             ' This factor restates dry values at the reference oxygen as (21 - O2) / (21 -
             ' reference). Dry O2 of 2.1% with a 3% reference gives 18.9 / 18 = 1.05. A reference
             ' of exactly 21 makes the denominator zero, which in Single arithmetic gives an
