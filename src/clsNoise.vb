@@ -84,7 +84,7 @@ Public Class clsNoise
     ''' every call divides again. Molecular mass and the Cp ratio are used as given.
     ''' </summary>
     Public Sub ModifyUnits()
-        If m_Units = 0 Then Exit Sub
+        If m_Units = UnitsEnum.SI Then Exit Sub
         m_StackHeight = CSng(m_StackHeight / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString)))
         m_FlowRate = CSng(m_FlowRate / UnitsConversionTable(VariableUnitsTable(FlaresVariables.MassFlowRate.ToString)))
         m_FlowingTemperature = CSng(m_FlowingTemperature / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Temperature.ToString)))
@@ -191,7 +191,7 @@ Public Class clsNoise
                 ' Since the table ascends, only one interval matches. For example, ratio 2.0 lies
                 ' between 1.9303 and 2.0364 and gives 38.5693 + 20.51 * 0.0697 ≈ 40.0.
                 If (rPressure(i) <= m_PressureRatio) And (m_PressureRatio < rPressure(i + 1)) Then
-                    rDeltaNoise = CSng((((r30Noise(i + 1) - r30Noise(i)) / (rPressure(i + 1) - rPressure(i))) * (m_PressureRatio - rPressure(i)) + r30Noise(i)))
+                    rDeltaNoise = ((r30Noise(i + 1) - r30Noise(i)) / (rPressure(i + 1) - rPressure(i))) * (m_PressureRatio - rPressure(i)) + r30Noise(i)
                 End If
             Next
         End If
@@ -224,7 +224,7 @@ Public Class clsNoise
 #Region "Properties- Output"
     Public ReadOnly Property CSound() As Single
         Get
-            If m_Units = 0 Then
+            If m_Units = UnitsEnum.SI Then
                 CSound = m_CSound
             Else
                 CSound = CSng(m_CSound * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString)))
@@ -242,7 +242,7 @@ Public Class clsNoise
             Dim i As Integer
             ' The stored distances stay in internal units, so every read converts them afresh.
             Dim rDistances() As Single = CType(m_Distances.Clone(), Single())
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 For i = 0 To m_StepsNumber
                     rDistances(i) = CSng(m_Distances(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
                 Next

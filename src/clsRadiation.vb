@@ -158,7 +158,7 @@ Public Class clsRadiation
     ''' fraction radiated and the molecular masses are used as given.
     ''' </summary>
     Public Sub ModifyUnits()
-        If m_Units = 0 Then Exit Sub
+        If m_Units = UnitsEnum.SI Then Exit Sub
         m_StackHeight = CSng(m_StackHeight / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString)))
         m_ExitSpeed = CSng(m_ExitSpeed / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString)))
         m_WindSpeed = CSng(m_WindSpeed / UnitsConversionTable(VariableUnitsTable(FlaresVariables.Speed.ToString)))
@@ -177,27 +177,27 @@ Public Class clsRadiation
     ''' </summary>
     Public Sub CalculateThermalRadiation()
         Dim rQ As Single
-        Dim rAng As Single
+        Dim rVerticalDistance As Single
         ' Method 0 passes wind/exit speed to Tilting. Any other value passes exit/wind speed to
         ' the Brzustowski-Sommer functions. Single division by a zero speed gives Infinity or NaN,
         ' not an exception.
-        If (m_CalculationMethod = 0) Then
+        If (m_CalculationMethod = MethodEnum.Simple) Then
             Dim rRapVel As Single = m_WindSpeed / m_ExitSpeed
             Dim rX As Single
             Dim rY As Single
             Tilting(rRapVel, m_FlameLength, rX, rY)
             ' The radiant point sits at half the tilted flame's horizontal and vertical extent.
             m_RadiantPointD = CSng(0.5 * rX)
-            rAng = CSng(0.5 * rY)
+            rVerticalDistance = CSng(0.5 * rY)
         Else
             Dim rRapVel As Single = m_ExitSpeed / m_WindSpeed
             Dim rEsR As Single = m_ExplosiveLimit * rRapVel * (m_MolecularMass / m_AirMolecularMass)
             Dim rDefR As Single = CSng(m_StackDiameter * rRapVel * Math.Sqrt(m_AirTemperature * m_MolecularMass / (m_AirMolecularMass * m_FlowingTemperature)))
             m_RadiantPointD = rXTiltingBrzustowskiSommer(rEsR, rDefR)
-            rAng = rYTiltingBrzustowskiSommer(rEsR, rDefR)
+            rVerticalDistance = rYTiltingBrzustowskiSommer(rEsR, rDefR)
         End If
         ' This is the height of the radiant point above the receiver plane, not above ground.
-        m_RadiantPointZ = m_StackHeight + rAng - m_CalculationHeight
+        m_RadiantPointZ = m_StackHeight + rVerticalDistance - m_CalculationHeight
         ' A negative wind direction skips this, so X and Y keep their previous values (zero on a
         ' new object).
         If m_WindDirection >= 0 Then
@@ -241,28 +241,28 @@ Public Class clsRadiation
     ''' </summary>
     Public Function GetThermalRadiationAtPoint(ByVal rX As Single, ByVal rY As Single) As Single
         Dim rQ As Single
-        Dim rAng As Single
+        Dim rVerticalDistance As Single
         Dim k As Single
-        Dim rZ As Single
+        Dim rZ_quadro As Single
         Dim rD As Single
         Dim rTrasm As Single
         Dim rDelta_quadro As Single
         'Calculate Angle and (x, y, z) coordinates
-        If (m_CalculationMethod = 0) Then
+        If (m_CalculationMethod = MethodEnum.Simple) Then
             Dim rSpeedRatio As Single = m_WindSpeed / m_ExitSpeed
             Dim rXTilting As Single
             Dim rYTilting As Single
             Tilting(rSpeedRatio, m_FlameLength, rXTilting, rYTilting)
             m_RadiantPointD = CSng(0.5 * rXTilting)
-            rAng = CSng(0.5 * rYTilting)
+            rVerticalDistance = CSng(0.5 * rYTilting)
         Else
             Dim rSpeedRatio As Single = m_ExitSpeed / m_WindSpeed
             Dim rES_r As Single = m_ExplosiveLimit * rSpeedRatio * (m_MolecularMass / m_AirMolecularMass)
             Dim rDef_r As Single = CSng(m_StackDiameter * rSpeedRatio * Math.Sqrt(m_AirTemperature * m_MolecularMass / (m_AirMolecularMass * m_FlowingTemperature)))
             m_RadiantPointD = rXTiltingBrzustowskiSommer(rES_r, rDef_r)
-            rAng = rYTiltingBrzustowskiSommer(rES_r, rDef_r)
+            rVerticalDistance = rYTiltingBrzustowskiSommer(rES_r, rDef_r)
         End If
-        m_RadiantPointZ = m_StackHeight + rAng - m_CalculationHeight
+        m_RadiantPointZ = m_StackHeight + rVerticalDistance - m_CalculationHeight
         If m_WindDirection >= 0 Then
             Dim rAngle As Single = CSng((270 - m_WindDirection) * Math.PI / 180)
             m_RadiantPointX = CSng(m_StackCoordinates.X + m_RadiantPointD * Math.Cos(rAngle))
@@ -270,14 +270,14 @@ Public Class clsRadiation
         End If
         'Calculate irradiation
         k = CSng(m_FractionRadiated * m_HeatReleased / (4 * Math.PI))
-        rZ = m_RadiantPointZ * m_RadiantPointZ
+        rZ_quadro = m_RadiantPointZ * m_RadiantPointZ
         rTrasm = m_Transmissivity
         ' The horizontal part is measured from the radiant point's map position, not from the
         ' stack.
         rDelta_quadro = (rX - m_RadiantPointX) * (rX - m_RadiantPointX) + (rY - m_RadiantPointY) * (rY - m_RadiantPointY)
         rD = CSng(Math.Sqrt(rDelta_quadro))
         ' The variable now holds the full squared slant distance.
-        rDelta_quadro = (rZ + rD * rD)
+        rDelta_quadro = (rZ_quadro + rD * rD)
         If Not m_ConstantTransmissivity Then
             Dim rDistance As Single = CSng(Math.Sqrt(rDelta_quadro))
             rTrasm = rGetTransmissivity(rDistance, m_RelativeHumidity)
@@ -300,7 +300,7 @@ Public Class clsRadiation
             ' Only m_Units = 1 converts outputs back to display units, into a copy, so the stored
             ' values stay in internal units and every read converts them afresh.
             Dim rDistances() As Single = CType(m_Distances.Clone(), Single())
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 For i = 0 To m_StepsNumber
                     rDistances(i) = CSng(m_Distances(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
                 Next
@@ -312,7 +312,7 @@ Public Class clsRadiation
         Get
             Dim i As Integer
             Dim rRadiation() As Single = CType(m_Radiation.Clone(), Single())
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 For i = 0 To m_StepsNumber
                     rRadiation(i) = CSng(m_Radiation(i) * UnitsConversionTable(VariableUnitsTable(FlaresVariables.ThermalRadiation.ToString)))
                 Next
@@ -322,7 +322,7 @@ Public Class clsRadiation
     End Property
     Public ReadOnly Property RadiantPointD() As Single
         Get
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 RadiantPointD = CSng(m_RadiantPointD * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Distance.ToString)))
             Else
                 RadiantPointD = m_RadiantPointD
@@ -331,7 +331,7 @@ Public Class clsRadiation
     End Property
     Public ReadOnly Property RadiantPointZ() As Single
         Get
-            If m_Units = 1 Then
+            If m_Units = UnitsEnum.USC Then
                 ' The vertical coordinate is converted with the Height factor, while the
                 ' horizontal offset uses Distance.
                 RadiantPointZ = CSng(m_RadiantPointZ * UnitsConversionTable(VariableUnitsTable(FlaresVariables.Height.ToString)))
