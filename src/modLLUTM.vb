@@ -160,7 +160,7 @@ Module modLLUTM
         ' e1 = (1 - Sqrt(1 - e^2)) / (1 + Sqrt(1 - e^2)), the footpoint series parameter.
         e1 = (1 - Sqrt(1 - eccSquared)) / (1 + Sqrt(1 - eccSquared))
 
-        X = UTMEasting - 500000     'Remove 500,000 meter offnunset for longitude
+        X = UTMEasting - 500000     'Remove 500,000 meter offset for longitude
         Y = UTMNorthing
 
         ' Val reads the leading digits, so "32 T" gives 32.
