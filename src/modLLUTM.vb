@@ -105,9 +105,9 @@ Module modLLUTM
         M = a * ((1 - eccSquared / 4 - 3 * eccSquared * eccSquared / 64 - 5 * eccSquared * eccSquared * eccSquared / 256) * LatRad - (3 * eccSquared / 8 + 3 * eccSquared * eccSquared / 32 + 45 * eccSquared * eccSquared * eccSquared / 1024) * Sin(2 * LatRad) + (15 * eccSquared * eccSquared / 256 + 45 * eccSquared * eccSquared * eccSquared / 1024) * Sin(4 * LatRad) - (35 * eccSquared * eccSquared * eccSquared / 3072) * Sin(6 * LatRad))
 
         ' The ByRef order is northing then easting, the reverse of GeogToUTM.
-        UTMEasting = CDbl((k0 * N * (A1 + (1 - T + C) * A1 * A1 * A1 / 6 + (5 - 18 * T + T * T + 72 * C - 58 * eccPrimeSquared) * A1 * A1 * A1 * A1 * A1 / 120) + 500000.0))
+        UTMEasting = k0 * N * (A1 + (1 - T + C) * A1 * A1 * A1 / 6 + (5 - 18 * T + T * T + 72 * C - 58 * eccPrimeSquared) * A1 * A1 * A1 * A1 * A1 / 120) + 500000.0
 
-        UTMNorthing = CDbl((k0 * (M + N * Math.Tan(LatRad) * (A1 * A1 / 2 + (5 - T + 9 * C + 4 * C * C) * A1 * A1 * A1 * A1 / 24 + (61 - 58 * T + T * T + 600 * C - 330 * eccPrimeSquared) * A1 * A1 * A1 * A1 * A1 * A1 / 720))))
+        UTMNorthing = k0 * (M + N * Math.Tan(LatRad) * (A1 * A1 / 2 + (5 - T + 9 * C + 4 * C * C) * A1 * A1 * A1 * A1 / 24 + (61 - 58 * T + T * T + 600 * C - 330 * eccPrimeSquared) * A1 * A1 * A1 * A1 * A1 * A1 / 720))
 
         ' Only strictly negative latitudes get the false northing; the equator stays at 0.
         If Lat < 0 Then
@@ -391,7 +391,7 @@ Module modLLUTM
             trovati(j) = EllipsoidT(j).Name
         Next
 
-        Return CType(trovati, String())
+        Return trovati
 
     End Function
 
