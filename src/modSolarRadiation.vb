@@ -82,15 +82,15 @@ Module modSolarRadiation
         f = g * h
         p = CSng(f * Math.Cos((a * 0.017453292F)) + e)
         ' 57.29578 is 180/pi.
-        b = CSng(Math.Asin(p) * 57.295780181884766R)
+        b = CSng(Math.Asin(p) * 57.29578F)
         s = 90.0F - b
         ' Calculate solar azimuth
         m = CSng((p * j - q) / (Math.Cos(b * 0.017453292F) * g))
-        c = CSng(Math.Acos(m) * 57.295780181884766R)
+        c = CSng(Math.Acos(m) * 57.29578F)
         ' Acos only returns 0..180, so the azimuth takes the sign of the hour angle.
         If c * a < 0.0F Then c = -c
         ' Factor between 0.98323 and 1.01677. It is highest at day 185 and lowest at day 1.
-        rRSE = CSng(1 + 0.01677 * Math.Sin(3.141592653589793 * (iJulian - 93) / 184))
+        rRSE = CSng(1 + 0.01677 * Math.Sin(Math.PI * (iJulian - 93) / 184))
         ' Load data to structure
         Solar.rAltitude = b
         Solar.rAzimuth = c
