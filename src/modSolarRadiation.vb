@@ -136,7 +136,7 @@ Module modSolarRadiation
 
             ' Converts only when sUni is not sUnits(0). The factor comes from the unit listed for
             ' ThermalRadiation.
-            If (sUni <> modDichiarazioni.sUnits(0)) Then
+            If (sUni <> modDichiarazioni.sUnits(UnitsEnum.SI)) Then
                 Dim sv As String = modDichiarazioni.VariableUnitsTable(modDichiarazioni.FlaresVariables.ThermalRadiation.ToString)
                 f *= modDichiarazioni.UnitsConversionTable.Item(sv)
             End If
