@@ -63,11 +63,11 @@ Module modCoordsWGS84
         ' Calculate central meridian of UTM zone
         dLng0 = 3 + 6 * (iUTMz - 1) - 180
 
-        dSEc2 = CDbl(dSEcc) / Math.Sqrt(1 - CDbl(dSEcc) * CDbl(dSEcc))
+        dSEc2 = dSEcc / Math.Sqrt(1 - dSEcc * dSEcc)
         ' e squared again, used as the series parameter of the meridian arc.
         dConA = CDbl(1) - dSMin / dSMaj * (dSMin / dSMaj)
         ' Second eccentricity squared, e^2 / (1 - e^2).
-        dSEpS = (CDbl(dSEcc) * CDbl(dSEcc)) / (1 - CDbl(dSEcc) * CDbl(dSEcc))
+        dSEpS = (dSEcc * dSEcc) / (1 - dSEcc * dSEcc)
 
 
         ' Compute ITERATIVE VALUES
@@ -136,10 +136,10 @@ Module modCoordsWGS84
 
         ' Calculate Eccentricity
         dSEcc = Math.Sqrt(1 - dSMin / dSMaj * (dSMin / dSMaj))
-        dSEc2 = CDbl(dSEcc / Math.Sqrt(1 - dSEcc * dSEcc))
+        dSEc2 = dSEcc / Math.Sqrt(1 - dSEcc * dSEcc)
 
-        dConA = CDbl(1) - CDbl(dSMin) / CDbl(dSMaj) * (CDbl(dSMin) / CDbl(dSMaj))
-        dSEpS = CDbl(dSEcc * dSEcc / (1 - dSEcc * dSEcc))
+        dConA = CDbl(1) - dSMin / dSMaj * (dSMin / dSMaj)
+        dSEpS = dSEcc * dSEcc / (1 - dSEcc * dSEcc)
 
         Dim Kr As Double
         ' Same formula as GeogToUTM, so the zone must be the one used for the forward conversion.
@@ -165,7 +165,7 @@ Module modCoordsWGS84
         End If
 
         ' Rectifying latitude: arc over a times (1 - e^2/4 - 3e^4/64 - 5e^6/256).
-        dM = dM0 / (dSMaj * CDbl(1 - dConA * (0.25 + CDbl(dConA) * (0.046875 + 5 * dConA / 256))))
+        dM = dM0 / (dSMaj * (1 - dConA * (0.25 + dConA * (0.046875 + 5 * dConA / 256))))
         ' Footpoint latitude series in Kr; 1.3125 is 21/16. This keeps a Sin(8 * dM) term that
         ' UTMtoLL leaves out.
         dPhi = dM + Kr * (1.5 - 27 * Kr * Kr / 32) * Math.Sin(2 * dM) + Kr * Kr * (1.3125 - 55 * Kr * Kr / 32) * Math.Sin(4 * dM)
