@@ -22,7 +22,6 @@ Module modCoordsWGS84
         Dim dN As Double, dT As Double, dC As Double, dA As Double
         Dim dM As Double, dM0 As Double
         Dim dEN As Double, dNO As Double
-        Dim N4 As Object
         Dim dConA As Double
         Dim dLng0 As Double
         Dim SLat As Object
@@ -95,7 +94,6 @@ Module modCoordsWGS84
         dEN += 500000
 
         dNO = dSFtr * (dM - dM0 + dN * Math.Tan(dLatr) * (dA * dA * (0.5 + dA * dA * ((5 - dT + 9 * dC + 4 * dC * dC) / 24 + dA * dA * (61 - 58 * dT + dT * dT + 600 * dC - 330 * dSEpS) / 720))))
-        N4 = dNO + 10000000
 
         ' The southern 10,000,000 m false northing is added only when the result is negative, so
         ' -110,000 becomes 9,890,000. The hemisphere is not returned, so callers must pass it to
