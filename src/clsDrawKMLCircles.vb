@@ -267,27 +267,27 @@ Friend Class clsDrawKMLCircles
 
     Private Sub WriteCircle(ByRef iFn As Short, ByVal iD As Integer, ByVal rRadius As Single)
 
-        Dim rDegToRad As Double
-        rDegToRad = Math.PI * 10 / 180
+        Dim dStepRad As Double
+        dStepRad = Math.PI * 10 / 180
 
         Dim sCoordinates, sLevelName As String
-        Dim lLon, lLat, mUTM, lUTM, dTheta As Double
+        Dim dLon, dLat, dEasting, dNorthing, dTheta As Double
         Dim i As Integer
 
         sCoordinates = String.Empty
         ' Steps of 10 degrees from 0 to 36 give 37 vertices. The last one, at 360 degrees, falls
         ' back on the first and closes the ring, as a KML LinearRing needs.
         For i = 0 To 10 * 3 + 6
-            dTheta = i * rDegToRad
+            dTheta = i * dStepRad
             ' The circle is laid out in the UTM plane around the centre, so rRadius is in the same
             ' units as the UTM coordinates. Each vertex is then converted back to longitude and
             ' latitude.
-            mUTM = m_CentreUTM.X + rRadius * Math.Cos(dTheta)
-            lUTM = m_CentreUTM.Y + rRadius * Math.Sin(dTheta)
-            UTMtoGeog(mUTM, lUTM, m_UTMZone, m_SouthernHemisphere, lLon, lLat)
+            dEasting = m_CentreUTM.X + rRadius * Math.Cos(dTheta)
+            dNorthing = m_CentreUTM.Y + rRadius * Math.Sin(dTheta)
+            UTMtoGeog(dEasting, dNorthing, m_UTMZone, m_SouthernHemisphere, dLon, dLat)
             ' KML coordinates are longitude, latitude, altitude. Altitude is fixed at 0, so the
             ' rings lie on the ground.
-            sCoordinates = sCoordinates & lLon.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lLat.ToString(Globalization.CultureInfo.InvariantCulture) & "," & 0.ToString & " "
+            sCoordinates = sCoordinates & dLon.ToString(Globalization.CultureInfo.InvariantCulture) & "," & dLat.ToString(Globalization.CultureInfo.InvariantCulture) & "," & 0.ToString & " "
         Next i
 
         ' Must match the style id written for the same index in WriteStyles.
@@ -426,11 +426,11 @@ Friend Class clsDrawKMLCircles
     End Sub
     Private Sub WriteLogo(ByRef iFn As Short)
 
-        Dim sRand As New Random
+        Dim oRand As New Random
         Dim rX, rY As Single
 
-        rX = sRand.NextDouble
-        rY = sRand.NextDouble
+        rX = oRand.NextDouble
+        rY = oRand.NextDouble
 
         PrintLine(iFn, "  <!-- Begin Screen Overlay -->")
         PrintLine(iFn, "  <ScreenOverlay id='idLogo'>")
