@@ -277,7 +277,7 @@ Friend Class clsDrawKMLCircles
         sCoordinates = String.Empty
         ' Steps of 10 degrees from 0 to 36 give 37 vertices. The last one, at 360 degrees, falls
         ' back on the first and closes the ring, as a KML LinearRing needs.
-        For i = 0 To 10 * 3 + 6
+        For i = 0 To 36
             dTheta = i * dStepRad
             ' The circle is laid out in the UTM plane around the centre, so rRadius is in the same
             ' units as the UTM coordinates. Each vertex is then converted back to longitude and
