@@ -171,7 +171,7 @@ Friend Class clsDrawStackKML
    Public Sub Draw()
 
       Dim x As Double, y As Double
-      Dim xy As Short
+      Dim iFn As Short
       x = m_Centre.X
       y = m_Centre.Y
 
@@ -192,34 +192,34 @@ Friend Class clsDrawStackKML
 
 
       ' FreeFile supplies an unused file number. Output mode overwrites any existing file.
-      xy = FreeFile()
-      FileOpen(xy, m_File, OpenMode.Output)
+      iFn = FreeFile()
+      FileOpen(iFn, m_File, OpenMode.Output)
 
-      PrintLine(xy, "<?xml version='1.0' encoding='UTF-8'?>")
-      PrintLine(xy, "<kml xmlns='http://earth.google.com/kml/2.1'>")
-      PrintLine(xy, "<Document>")
-      PrintLine(xy, "<open>1</open>")
+      PrintLine(iFn, "<?xml version='1.0' encoding='UTF-8'?>")
+      PrintLine(iFn, "<kml xmlns='http://earth.google.com/kml/2.1'>")
+      PrintLine(iFn, "<Document>")
+      PrintLine(iFn, "<open>1</open>")
       ' Title must be assigned before Draw, because calling Trim on Nothing throws. The URL checks
       ' use the Trim function, which accepts Nothing.
-      If m_Title.Trim() <> String.Empty Then PrintLine(xy, "<name>" & Security.SecurityElement.Escape(m_Title) & "</name>")
-      PrintLine(xy, "<description>FLARES http://www.flaresmodel.example</description>")
+      If m_Title.Trim() <> String.Empty Then PrintLine(iFn, "<name>" & Security.SecurityElement.Escape(m_Title) & "</name>")
+      PrintLine(iFn, "<description>FLARES http://www.flaresmodel.example</description>")
 
       if Trim(m_sLogoURL)<>String.Empty Then
-         WriteLogo (xy)
+         WriteLogo (iFn)
       end if
 
       if Trim(m_sLegendURL)<>String.Empty Then
-         WriteOverlay (xy)
+         WriteOverlay (iFn)
       end if
 
-      WriteStyles(xy)
-      WriteLookAt(xy)
-      WriteStack(xy)
+      WriteStyles(iFn)
+      WriteLookAt(iFn)
+      WriteStack(iFn)
 
-      PrintLine(xy, "</Document>")
-      PrintLine(xy, "</kml>")
+      PrintLine(iFn, "</Document>")
+      PrintLine(iFn, "</kml>")
 
-      FileClose(xy)
+      FileClose(iFn)
    End Sub
 
    Private Sub WriteStack(ByVal ifn As Integer)
@@ -228,7 +228,7 @@ Friend Class clsDrawStackKML
       Dim sStyle As String
       Dim theta As Double
       Dim dphi As Single
-      Dim CallRadius As Double
+      Dim dRadius As Double
       Dim lon, lat As Double
       Dim xc, yc As Double
       Dim i As Integer
@@ -239,7 +239,7 @@ Friend Class clsDrawStackKML
 
       ' The radius is added to UTM coordinates, so after ModifyUnits the diameter must be in
       ' metres.
-      CallRadius = m_StackDiameter * 0.5
+      dRadius = m_StackDiameter * 0.5
       dphi = (Math.PI / 180) * 10
 
       ' Steps of 10° from 0 to 36 give 37 points. The last one, at 360°, returns to the first and
@@ -247,9 +247,9 @@ Friend Class clsDrawStackKML
       For i = 0 To 36 Step 1
 
          theta = i * dphi
-         xc = m_CentreUTM.X + CallRadius * Math.Cos(theta)
+         xc = m_CentreUTM.X + dRadius * Math.Cos(theta)
          ' Subtracting the sine makes the ring run clockwise with north up.
-         yc = m_CentreUTM.Y - CallRadius * Math.Sin(theta)
+         yc = m_CentreUTM.Y - dRadius * Math.Sin(theta)
 
          UTMtoGeog(xc, yc, m_UTMZone, m_SouthernHemisphere, lon, lat)
          sCoords = sCoords & lon.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lat.ToString(Globalization.CultureInfo.InvariantCulture) & "," & m_StackHeight.ToString(Globalization.CultureInfo.InvariantCulture) & " "
