@@ -202,7 +202,7 @@ Friend Class clsDrawStackKML
       ' Title must be assigned before Draw, because calling Trim on Nothing throws. The URL checks
       ' use the Trim function, which accepts Nothing.
       If m_Title.Trim() <> String.Empty Then PrintLine(iFn, "<name>" & Security.SecurityElement.Escape(m_Title) & "</name>")
-      PrintLine(iFn, "<description>FLARES http://www.flaresmodel.example</description>")
+      PrintLine(iFn, "<description>" & sDescription & "</description>")
 
       if Trim(m_sLogoURL)<>String.Empty Then
          WriteLogo (iFn)
