@@ -195,11 +195,11 @@ Public Class frmOptions
             Else
                 ' Check that the input maximum thermal radiation is not exceeded by 
                 ' the maximum solar radiation
-                Dim iMaxThermalRadiation = CSng(txtMaximumRadiation.Text)
-                Dim iSolarRadiation = CSng(txtMaximumSolarRadiation.Text)
+                Dim rMaxThermalRadiation = CSng(txtMaximumRadiation.Text)
+                Dim rSolarRadiation = CSng(txtMaximumSolarRadiation.Text)
                 ' Both values are in the units currently shown, so no conversion is needed to
                 ' compare them.
-                If iSolarRadiation > iMaxThermalRadiation Then
+                If rSolarRadiation > rMaxThermalRadiation Then
                     sMessage = "The maximum solar radiation cannot exceed the maximum allowed thermal radiation"
                     oTextField = txtMaximumSolarRadiation
                     txtIssueError(oTextField, sMessage)
@@ -477,7 +477,7 @@ Public Class frmOptions
             End If
 
             ' The start value is far below any real result, so the first hour always replaces it.
-            Dim iShortWave As Single = -10000000000.0! ' min possible value
+            Dim rMaxShortWave As Single = -10000000000.0! ' min possible value
             Dim iJd As Integer
             Dim dToday As Date = dStarDate
 
@@ -493,7 +493,7 @@ Public Class frmOptions
                 ' below are taken after both calls for that hour.
                 SunPosition(rLatitude, rLongitude, rTimeZone, iJd, iHhToday)
                 SolarRadiation(Solar.rSinAltitude, iCloudCover, sUnits)
-                iShortWave = Math.Max(iShortWave, Solar.rShortWave)
+                rMaxShortWave = Math.Max(rMaxShortWave, Solar.rShortWave)
                 If chkWriteFile.Checked Then
                     Dim sRecord As String
                     ' The date is the same local hour that iJd and SunPosition use.
@@ -512,7 +512,7 @@ Public Class frmOptions
             End If
             ' The peak is written in the units currently selected in the form, because sUnits is
             ' passed to SolarRadiation.
-            txtMaximumSolarRadiation.Text = iShortWave.ToString("0.000")
+            txtMaximumSolarRadiation.Text = rMaxShortWave.ToString("0.000")
 
         Catch oEx As Exception
             Dim msg As String
