@@ -447,9 +447,9 @@ Public Class frmOptions
 
             Dim iTheYear = Now().Year
             ' Date interval
-            Dim dStarDate As New Date(iTheYear, 1, 1, 0, 0, 0)
+            Dim dStartDate As New Date(iTheYear, 1, 1, 0, 0, 0)
             Dim dEndDate As New Date(iTheYear, 12, 31, 23, 0, 0)
-            Dim oTimeSpan As TimeSpan = dEndDate - dStarDate
+            Dim oTimeSpan As TimeSpan = dEndDate - dStartDate
             ' Both ends are whole hours, so this counts every hour in the year: 364 * 24 + 23 + 1
             ' = 8760, or 8784 in a leap year, because the current year is used.
             Dim iTotDates As Integer = CInt(oTimeSpan.TotalHours + 1)
@@ -479,7 +479,7 @@ Public Class frmOptions
             ' The start value is far below any real result, so the first hour always replaces it.
             Dim rMaxShortWave As Single = -10000000000.0! ' min possible value
             Dim iJd As Integer
-            Dim dToday As Date = dStarDate
+            Dim dToday As Date = dStartDate
 
             For i As Integer = 0 To iTotDates - 1
                 ' The hour is advanced before it is used, so the samples run from 01:00 on 1
