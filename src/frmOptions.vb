@@ -195,11 +195,11 @@ Public Class frmOptions
             Else
                 ' Check that the input maximum thermal radiation is not exceeded by 
                 ' the maximum solar radiation
-                Dim iMaxThermalRadiation = CSng(txtMaximumRadiation.Text)
-                Dim iSolarRadiation = CSng(txtMaximumSolarRadiation.Text)
+                Dim rMaxThermalRadiation = CSng(txtMaximumRadiation.Text)
+                Dim rSolarRadiation = CSng(txtMaximumSolarRadiation.Text)
                 ' Both values are in the units currently shown, so no conversion is needed to
                 ' compare them.
-                If iSolarRadiation > iMaxThermalRadiation Then
+                If rSolarRadiation > rMaxThermalRadiation Then
                     sMessage = "The maximum solar radiation cannot exceed the maximum allowed thermal radiation"
                     oTextField = txtMaximumSolarRadiation
                     txtIssueError(oTextField, sMessage)
@@ -447,9 +447,9 @@ Public Class frmOptions
 
             Dim iTheYear = Now().Year
             ' Date interval
-            Dim dStarDate As New Date(iTheYear, 1, 1, 0, 0, 0)
+            Dim dStartDate As New Date(iTheYear, 1, 1, 0, 0, 0)
             Dim dEndDate As New Date(iTheYear, 12, 31, 23, 0, 0)
-            Dim oTimeSpan As TimeSpan = dEndDate - dStarDate
+            Dim oTimeSpan As TimeSpan = dEndDate - dStartDate
             ' Both ends are whole hours, so this counts every hour in the year: 364 * 24 + 23 + 1
             ' = 8760, or 8784 in a leap year, because the current year is used.
             Dim iTotDates As Integer = CInt(oTimeSpan.TotalHours + 1)
@@ -477,9 +477,9 @@ Public Class frmOptions
             End If
 
             ' The start value is far below any real result, so the first hour always replaces it.
-            Dim iShortWave As Single = -10000000000.0! ' min possible value
+            Dim rMaxShortWave As Single = -10000000000.0! ' min possible value
             Dim iJd As Integer
-            Dim dToday As Date = dStarDate
+            Dim dToday As Date = dStartDate
 
             For i As Integer = 0 To iTotDates - 1
                 ' The hour is advanced before it is used, so the samples run from 01:00 on 1
@@ -493,7 +493,7 @@ Public Class frmOptions
                 ' below are taken after both calls for that hour.
                 SunPosition(rLatitude, rLongitude, rTimeZone, iJd, iHhToday)
                 SolarRadiation(Solar.rSinAltitude, iCloudCover, sUnits)
-                iShortWave = Math.Max(iShortWave, Solar.rShortWave)
+                rMaxShortWave = Math.Max(rMaxShortWave, Solar.rShortWave)
                 If chkWriteFile.Checked Then
                     Dim sRecord As String
                     ' The date is the same local hour that iJd and SunPosition use.
@@ -512,7 +512,7 @@ Public Class frmOptions
             End If
             ' The peak is written in the units currently selected in the form, because sUnits is
             ' passed to SolarRadiation.
-            txtMaximumSolarRadiation.Text = iShortWave.ToString("0.000")
+            txtMaximumSolarRadiation.Text = rMaxShortWave.ToString("0.000")
 
         Catch oEx As Exception
             Dim msg As String
