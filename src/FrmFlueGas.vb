@@ -567,7 +567,7 @@ Public Class frmFlueGas
         If cmbSmoke.SelectedIndex = 0 Then
             ' Index 0 is the SelectType placeholder. Letting it through would pick the -999 soot
             ' factor.
-            MessageBox.Show("Select the flare smoking type.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Select the flare smoking type.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Function
         End If
         '
@@ -632,7 +632,7 @@ Public Class frmFlueGas
         If CSng(lblTotalAmountValueAir.Text) <> 100.0 Then
             ' The label holds the total rounded to three decimals, so the rounded value must be
             ' exactly 100.
-            MessageBox.Show("Air composition must sum to 100.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Air composition must sum to 100.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Function
         End If
         '
@@ -640,10 +640,10 @@ Public Class frmFlueGas
         If CSng(lblTotalAmountValue.Text) > 100.0 Then
             ' Stream totals above 100 are refused. Totals below 100 may proceed after
             ' confirmation.
-            MessageBox.Show("Stream composition cannot sum to a number greater than 100.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Stream composition cannot sum to a number greater than 100.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Function
         ElseIf CSng(lblTotalAmountValue.Text) < 100.0 Then
-            If MessageBox.Show("Stream composition does not sum to 100. Proceed anyway ?", "FLARES", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+            If MessageBox.Show("Stream composition does not sum to 100. Proceed anyway ?", sMsgCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                 Exit Function
             End If
         End If

@@ -331,7 +331,7 @@ Friend Class frmDimTorcia
 
 			End Select
 		Catch ex As Exception
-			MessageBox.Show("Error saving map file '" & sFile & "'" & vbCrLf & ex.Message, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+			MessageBox.Show("Error saving map file '" & sFile & "'" & vbCrLf & ex.Message, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 
 	End Sub

@@ -131,7 +131,7 @@ Friend Class frmDimensionamento
 				' Index 0 is the "Select" placeholder, so a lookup without a real gas is refused.
 				If cmbGas.SelectedIndex = 0 Then
 					sMessaggio = "Select a gas and specify a burner diameter"
-					MessageBox.Show(sMessaggio, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+					MessageBox.Show(sMessaggio, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 					Exit Function
 				End If
 			End If
@@ -332,7 +332,7 @@ Friend Class frmDimensionamento
 			' Reset so that later diameter changes do not index into a table that may not match
 			' the list.
 			iCurrentGas = 0
-			MessageBox.Show("Error addigning burber diameter", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+			MessageBox.Show("Error addigning burber diameter", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
 		End Try
 

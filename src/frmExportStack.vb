@@ -167,7 +167,7 @@ Public Class frmExportStack
 
         If bCreated Then
             sMessage = "Stack KML correctly exported." & vbCrLf & "Do you want to open it?"
-            If MessageBox.Show(sMessage, "FLARES", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(sMessage, sMsgCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
 
                 Try
                     ' Opens the file with whatever program the shell associates with .kml. If
@@ -263,7 +263,7 @@ Public Class frmExportStack
 
         Catch exc
 
-            MessageBox.Show("Error exporting KML file '" & KMLStackExport.sFile & "'" & vbCrLf & exc.Message, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Error exporting KML file '" & KMLStackExport.sFile & "'" & vbCrLf & exc.Message, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             bCreated = False
 
         End Try

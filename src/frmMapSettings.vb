@@ -284,7 +284,7 @@ Public Class frmMapSettings
         bAddLevel = True
         If iSel >= 0 Then
             sOut = "Modify the selected level ?"
-            If MessageBox.Show(sOut, "FLARES", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(sOut, sMsgCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
                 bAddLevel = False
             End If
         End If
@@ -355,7 +355,7 @@ Public Class frmMapSettings
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
         If iSel < 0 Then
-            MessageBox.Show("Select the level to remove.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Select the level to remove.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
         ' Removing a row shifts the rows below it, so iSel is cleared rather than kept.
@@ -377,7 +377,7 @@ Public Class frmMapSettings
 
     Private Sub btnRemoveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveAll.Click
         If iLevelsIn = 0 Then
-            MessageBox.Show("There are no levels to remove.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("There are no levels to remove.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
         lstViewLevels.Items.Clear()
@@ -400,7 +400,7 @@ Public Class frmMapSettings
         Dim sOut As String
 
         If Not BaseMap.bStackPositioned Then
-            MessageBox.Show("Load a base map and position the stack first.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show("Load a base map and position the stack first.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
@@ -413,7 +413,7 @@ Public Class frmMapSettings
 
         If bShowThermalRadiationMap Then
             If iRadiationLevels = 0 Then
-                MessageBox.Show(sOut, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(sOut, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
             ' The radii are in map units here (bKML False), as DrawCircles expects.
@@ -427,7 +427,7 @@ Public Class frmMapSettings
 
         ElseIf bShowNoiseLevelMap Then
             If iNoiseLevels = 0 Then
-                MessageBox.Show(sOut, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(sOut, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
             FindDistancesNoise(False, bProceed)
@@ -471,20 +471,20 @@ Public Class frmMapSettings
         ' A level cell edited in the list (LabelEdit) must still hold a number.
         For i = 0 To Me.iLevelsIn - 1
             If Not IsNumeric(Me.lstViewLevels.Items(i).SubItems(0).Text) Then
-                MessageBox.Show("Insert a numeric value for the level.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("Insert a numeric value for the level.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Function
             End If
         Next
 
         If Me.iLevelsIn = 0 Then
-            MessageBox.Show("Specify at least one level", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Specify at least one level", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Function
         ElseIf iLevelsIn > 1 Then
             For i = 0 To Me.iLevelsIn - 2
                 rFirst = CSng(Me.lstViewLevels.Items(i).SubItems(0).Text)
                 rSecond = CSng(Me.lstViewLevels.Items(i + 1).SubItems(0).Text)
                 If rFirst >= rSecond Then
-                    MessageBox.Show("Levels must be in increasing order.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Levels must be in increasing order.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Function
                 ElseIf rFirst >= rMax Or rSecond >= rMax Then
                     bGreaterMax = True
@@ -499,7 +499,7 @@ Public Class frmMapSettings
             sOut = "One or more levels are greater or equal to the maximum value (" & rMax.ToString & ")." & vbNewLine & _
                    "Such levels will be not plotted." & vbNewLine & _
                    "Proceed anyway ?"
-            If MessageBox.Show(sOut, "FLARES", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+            If MessageBox.Show(sOut, sMsgCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                 Exit Function
             End If
         End If
@@ -1030,7 +1030,7 @@ Public Class frmMapSettings
 
         Catch exc As Exception
 
-            MessageBox.Show("Error exporting KML file '" & KMLExport.sFile & "'" & vbNewLine & exc.Message, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Error exporting KML file '" & KMLExport.sFile & "'" & vbNewLine & exc.Message, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             bCreated = False
         End Try
     End Sub
@@ -1146,14 +1146,14 @@ Public Class frmMapSettings
         sOut = "No valid levels found. Unable to proceed."
         If bShowThermalRadiationMap Then
             If iRadiationLevels = 0 Then
-                MessageBox.Show(sOut, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(sOut, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             Else
                 FindDistancesThermalRadiation(True, bProceed)
             End If
         ElseIf bShowNoiseLevelMap Then
             If iNoiseLevels = 0 Then
-                MessageBox.Show(sOut, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(sOut, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             Else
                 FindDistancesNoise(True, bProceed)
@@ -1170,7 +1170,7 @@ Public Class frmMapSettings
 
             sOut = "KML correctly exported." & vbNewLine & _
                    "Do you want to open it?"
-            If MessageBox.Show(sOut, "FLARES", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(sOut, sMsgCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
                 Try
                     System.Diagnostics.Process.Start(KMLExport.sFile)
                 Catch exc As Exception
@@ -1334,7 +1334,7 @@ Public Class frmMapSettings
         Catch exc As Exception
 
             sLegendFile = String.Empty
-            MessageBox.Show("Error creating the plot legend." & vbNewLine & exc.Message, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Error creating the plot legend." & vbNewLine & exc.Message, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub

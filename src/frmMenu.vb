@@ -193,7 +193,7 @@ Friend Class frmMenu
 
 
         Catch ex As Exception
-            MessageBox.Show("Error saving file '" & sConfigurationFile & "'" & vbCrLf & ex.Message, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Error saving file '" & sConfigurationFile & "'" & vbCrLf & ex.Message, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
 
@@ -465,7 +465,7 @@ Friend Class frmMenu
 
             If Not System.IO.File.Exists(BaseMap.sFile) Then
                 MessageBox.Show("Cannot load map because file " & vbCrLf & BaseMap.sFile & vbCrLf & "does not exist.", _
-                                "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -902,7 +902,7 @@ Friend Class frmMenu
         Catch ex As Exception
 
             Dim sError As String = "Error clearing map." & vbCrLf & ex.Message
-            MessageBox.Show(sError, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(sError, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
 
         End Try
@@ -1092,7 +1092,7 @@ Friend Class frmMenu
 
     Private Sub CheckUpdates()
 
-        MessageBox.Show("Function not available in evaluation mode.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show("Function not available in evaluation mode.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub SendFeedbackToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendFeedbackToolStripMenuItem.Click
@@ -1110,7 +1110,7 @@ Friend Class frmMenu
         Catch ex As Exception
             Dim sError As String = "Error opening email program." & vbCrLf
             sError &= ex.Message
-            MessageBox.Show(sError, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(sError, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -1192,7 +1192,7 @@ Friend Class frmMenu
             sFile = Options.sTemporaryFilesFolder & "SizingParameters.txt"
             OpenFile(sFile)
         Else
-            MessageBox.Show("Carry out the stack sizing first.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Carry out the stack sizing first.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
 
@@ -1219,7 +1219,7 @@ Friend Class frmMenu
             sFile = Options.sTemporaryFilesFolder & "ThermalRadiation.txt"
             OpenFile(sFile)
         Else
-            MessageBox.Show("Calculate the thermal impact first.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Calculate the thermal impact first.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
 
@@ -1239,7 +1239,7 @@ Friend Class frmMenu
             bShowNoiseLevelChart = False
             frmImpactCharts.ShowDialog()
         Else
-            MessageBox.Show("Calculate the thermal impact first.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Calculate the thermal impact first.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
 
@@ -1270,7 +1270,7 @@ Friend Class frmMenu
             sFile = Options.sTemporaryFilesFolder & "Noise.txt"
             OpenFile(sFile)
         Else
-            MessageBox.Show("Calculate the acoustic impact first.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Calculate the acoustic impact first.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
 
@@ -1290,7 +1290,7 @@ Friend Class frmMenu
             bShowNoiseLevelChart = True
             frmImpactCharts.ShowDialog()
         Else
-            MessageBox.Show("Calculate the acoustic impact first.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Calculate the acoustic impact first.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
 
@@ -1373,7 +1373,7 @@ Friend Class frmMenu
             sFile = Options.sTemporaryFilesFolder & "FlueGasParameters.txt"
             OpenFile(sFile)
         Else
-            MessageBox.Show("Calculate the flue gas properties first.", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Calculate the flue gas properties first.", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
 

@@ -144,14 +144,14 @@ Public Class frmOptions
         If bTextFieldIsEmpty(txtAirMolecularMass, sMessage) Then Exit Function
         If txtTemporaryFilesFolder.Text.Trim = String.Empty Then
             sMessage = "Select the temporary folder."
-            MessageBox.Show(sMessage, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(sMessage, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Function
         End If
 
         If Not IO.Directory.Exists(txtTemporaryFilesFolder.Text) Then
             sMessage = "The temporary folder " & txtTemporaryFilesFolder.Text _
             & " must exist." & vbCrLf & "Define it before proceding."
-            MessageBox.Show(sMessage, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(sMessage, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Function
         End If
 

@@ -109,15 +109,15 @@ Public Class frmSetMapCoordinates
 
         If txtXi_Pix.Text.Trim = String.Empty Or txtYi_Pix.Text.Trim = String.Empty Then
 
-            MessageBox.Show("Specify the coordinates of the initial point in pixels by clicking over the map", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Specify the coordinates of the initial point in pixels by clicking over the map", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         ElseIf txtXf_Pix.Text.Trim = String.Empty Or txtYf_Pix.Text.Trim = String.Empty Then
 
-            MessageBox.Show("Specify the coordinates of the final point in pixels by clicking over the map", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Specify the coordinates of the final point in pixels by clicking over the map", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         ElseIf txtXi_Pix.Text.Trim = txtXf_Pix.Text.Trim And txtYi_Pix.Text.Trim = txtYf_Pix.Text.Trim Then
 
-            MessageBox.Show("Specify two different points in pixels by clicking over the map", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Specify two different points in pixels by clicking over the map", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         ElseIf Not IsNumeric(txtXi_Units.Text) Then
 

@@ -69,7 +69,7 @@ Public Class frmStackCoordinates
 
         ' Only the map-unit fields are checked; the pixel fields are saved as they stand.
         If (txtX.Text.Trim = String.Empty) Or (txtY.Text.Trim = String.Empty) Then
-            MessageBox.Show("Specify the coordinates of the stack by clicking over the map", "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Specify the coordinates of the stack by clicking over the map", sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             bCheckInput = True
         End If

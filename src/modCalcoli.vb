@@ -257,7 +257,7 @@ Partial Module modCalcoli
             ' assigned.
             sProcedure = "Error during tilting" & vbCrLf & exc.Message
 
-            MessageBox.Show(sProcedure, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(sProcedure, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         End Try
 

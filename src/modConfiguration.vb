@@ -188,7 +188,7 @@ Module modConfiguration
             ' on to the next section.
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                 vbCrLf & "Area: Options" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
     End Function
@@ -322,7 +322,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                   vbCrLf & "Area: BaseMap" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -414,7 +414,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                   vbCrLf & "Area: Sizing" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -520,7 +520,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                   vbCrLf & "Area: ThermalImpact" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -585,7 +585,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                   vbCrLf & "Area: AcousticImpact" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -614,7 +614,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                   vbCrLf & "Area: RadiationLevels" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -694,7 +694,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                   vbCrLf & "Area: SingleRadiationLevel" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -723,7 +723,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                   vbCrLf & "Area: NoiseLevels" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -799,7 +799,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                   vbCrLf & "Area: SingleNoiseLevel" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -851,7 +851,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                         vbCrLf & "Area: KMLExportRadiation" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -904,7 +904,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                         vbCrLf & "Area: KMLExportNoise" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -969,7 +969,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                         vbCrLf & "Area: KMLStackExport" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
     End Function
@@ -1017,7 +1017,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                         vbCrLf & "Area: Stream" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
     End Function
@@ -1047,7 +1047,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                         vbCrLf & "Area: StreamComposition" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -1076,7 +1076,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                         vbCrLf & "Area: AirComposition" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -1116,7 +1116,7 @@ Module modConfiguration
         Catch ex As Exception
             Dim msg As String = "Error saving configuration file " & sConfigurationFile &
                         vbCrLf & "Area: EffectiveStackParameters" & vbCrLf & ex.Message
-            MessageBox.Show(msg, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msg, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
 
@@ -1141,7 +1141,7 @@ Module modConfiguration
             MessageBox.Show("Error opening file '" & sConfigurationFile &
                             "'" & vbCrLf &
                             ex.Message,
-                            "FLARES",
+                            sMsgCaption,
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Error)
             If Not IsNothing(xmlDoc) Then

@@ -112,10 +112,10 @@ Module modUtilities
             Try
                 Start(sFileToOpen)
             Catch exc As Exception
-                MessageBox.Show("Unable to open file" & Chr(13) & Chr(10) & sFileToOpen & Chr(13) & Chr(10) & exc.Message, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Unable to open file" & Chr(13) & Chr(10) & sFileToOpen & Chr(13) & Chr(10) & exc.Message, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Else
-            MessageBox.Show("Unable to open file" & Chr(13) & Chr(10) & sFileToOpen, "FLARES", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Unable to open file" & Chr(13) & Chr(10) & sFileToOpen, sMsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub
     ''' <summary>
