@@ -34,7 +34,7 @@ Public Class clsNoise
             m_StackHeight = Value
         End Set
     End Property
-    Public WriteOnly Property Stepsnumber() As Integer
+    Public WriteOnly Property StepsNumber() As Integer
         Set(ByVal Value As Integer)
             m_StepsNumber = Value
         End Set

@@ -116,7 +116,7 @@ Friend Class frmImpattoAcustico
         oNoise.CalculationStep = AcousticImpact.rStep
         oNoise.InitialDistance = AcousticImpact.rInitialDistance
         oNoise.StackHeight = AcousticImpact.rStackHeight
-        oNoise.Stepsnumber = AcousticImpact.iStepsNumber
+        oNoise.StepsNumber = AcousticImpact.iStepsNumber
         oNoise.CalculationHeight = AcousticImpact.rCalculationHeight
 
         oNoise.ModifyUnits()

@@ -78,7 +78,7 @@ Public Class FlueGasNoiseTests
         TestSetup.StartBehindLicence()
         Dim rC As Double = 91.2 * Math.Sqrt(1.4 * 500 / 29)
         Dim oNoise As New clsNoise With {.Units = UnitsEnum.USC, .PressureRatio = 2.0, .RatioCp = 1.4, .MolecularMass = 29,
-            .FlowingTemperature = 500 * 1.8, .FlowRate = 36000 * 2.20462, .InitialDistance = 30 * 3.28084, .CalculationStep = 30 * 3.28084, .Stepsnumber = 1}
+            .FlowingTemperature = 500 * 1.8, .FlowRate = 36000 * 2.20462, .InitialDistance = 30 * 3.28084, .CalculationStep = 30 * 3.28084, .StepsNumber = 1}
         oNoise.ModifyUnits()
         oNoise.CalculateNoiseLevel()
         Assert.Equal(39.9989 + 10 * Math.Log10(36000 * rC * rC / 7200), oNoise.Noise30m, 2)
