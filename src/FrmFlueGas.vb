@@ -1161,7 +1161,7 @@ Public Class frmFlueGas
         Try
 
             'Prepare heading
-            Dim DateStart As Object = Now
+            Dim oNow As Object = Now
             Dim iYear As Integer
             iYear = Year(Now)
             Dim sCopyrightYear As String
@@ -1183,7 +1183,7 @@ Public Class frmFlueGas
 
             '*** File creation  ***
             PrintLine(iHnd, String.Empty)
-            PrintLine(iHnd, "File created on " & DateStart.ToString)
+            PrintLine(iHnd, "File created on " & oNow.ToString)
 
             '*** Input ***
             PrintLine(iHnd, String.Empty)
