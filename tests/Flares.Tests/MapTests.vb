@@ -188,7 +188,8 @@ Public Class MapTests
 
             Assert.True(File.Exists(Path.ChangeExtension(sFile, ".bmp")))
             ' Ranges 30 * 10^(30/20) and 30 * 10^(20/20) m from the stack top 40 m up: 948 and 297 m
-            ' on the ground, around the stack moved by up to 60 m (the evaluation copy's offset).
+            ' on the ground, around the stack moved by up to 60 m (the evaluation copy's offset), kept
+            ' as a Single: to 0.5 m at this northing.
             Dim rings As List(Of Double()()) = KMLRings(sFile)
             Assert.Equal(2, rings.Count)
             For i As Integer = 0 To 1
@@ -196,8 +197,8 @@ Public Class MapTests
                 GeogToUTM(rings(i)(0)(1), rings(i)(0)(0), e0, n0, 32)
                 GeogToUTM(rings(i)(18)(1), rings(i)(18)(0), e18, n18, 32)
                 Assert.Equal({948.0, 297.0}(i), Math.Sqrt((e0 - e18) ^ 2 + (n0 - n18) ^ 2) / 2, 0)
-                Assert.InRange((e0 + e18) / 2, 500000, 500060)
-                Assert.InRange((n0 + n18) / 2, 4500000, 4500060)
+                Assert.InRange((e0 + e18) / 2, 499999.5, 500060.5)
+                Assert.InRange((n0 + n18) / 2, 4499999.5, 4500060.5)
             Next
         Next
         ' Opened again from the menu, the form keeps one entry per font size and family.
